@@ -130,11 +130,11 @@ Public Class DBUtil
     End Function
 
     ''' <summary>
-    ''' The result is the assembly's directory from CodeBase, then "\", the name, and ".xml". For
+    ''' The result is the assembly's directory from its Location, then "\", the name, and ".xml". For
     ''' example, "XMLData\HH_DEVICE_TB" becomes "&lt;that directory&gt;\XMLData\HH_DEVICE_TB.xml".
     ''' </summary>
     Public Shared Function GetXmlPath(ByVal sXmlFileName As String) As String
-        Dim sLaunchPath As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase)
+        Dim sLaunchPath As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
         Return sLaunchPath & "\" & sXmlFileName & ".xml"
     End Function
 

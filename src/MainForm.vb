@@ -58,7 +58,8 @@ Public Class MainForm
         Cursor.Current = Cursors.Default
     End Sub
     ''' <summary>
-    ''' Activated fires again whenever a dialog owned by this form closes. Each dialog can set
+    ''' Activated fires when this form is first shown, and ToggleShowPanels raises it again whenever
+    ''' a dialog that it opened closes (Mono does not raise it on that close). Each dialog can set
     ''' FormNameToShow before closing, and this handler then shows the screen it chose, so this is
     ''' the main navigation loop.
     ''' </summary>
@@ -78,7 +79,7 @@ Public Class MainForm
         Cursor.Current = Cursors.Default
     End Sub
     Private Sub SetWakeupOn()
-        Dim currentPath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName().CodeBase)
+        Dim currentPath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
         ' The executable name is fixed here, so it must match the deployed file name or the
         ' wake-up launch points at nothing.
         currentPath &= "\PellaLia.exe"
@@ -107,6 +108,7 @@ Public Class MainForm
                 frmLogin.Text = Me.Text
                 frmLogin.Owner = Me
                 frmLogin.ShowDialog()
+                OnActivated(EventArgs.Empty)
             Case "ValidatePlate"
                 ShowPanel("ValidatePlate")
             Case "PlateInfoEntry"
@@ -124,31 +126,37 @@ Public Class MainForm
                 frmGenericViewer.Text = Me.Text
                 frmGenericViewer.Owner = Me
                 frmGenericViewer.ShowDialog()
+                OnActivated(EventArgs.Empty)
             Case "PrintCitation"
                 Dim oPrnctn As New ZebraDevelopmentSDK.frmPrinterConnection
                 oPrnctn.Text = Me.Text
                 oPrnctn.Owner = Me
                 oPrnctn.ShowDialog()
+                OnActivated(EventArgs.Empty)
             Case "CitationList"
                 frmCitations = New frmCitationList
                 frmCitations.Text = Me.Text
                 frmCitations.Owner = Me
                 frmCitations.ShowDialog()
+                OnActivated(EventArgs.Empty)
             Case "SyncCitations"
                 frmSync = New frmSyncScreen
                 frmSync.Text = Me.Text
                 frmSync.Owner = Me
                 frmSync.ShowDialog()
+                OnActivated(EventArgs.Empty)
             Case "UserPref"
                 frmOptions = New frmOptionsScreen
                 frmOptions.Text = Me.Text
                 frmOptions.Owner = Me
                 frmOptions.ShowDialog()
+                OnActivated(EventArgs.Empty)
             Case "About"
                 frmAbout = New frmAboutScreen
                 frmAbout.Text = Me.Text
                 frmAbout.Owner = Me
                 frmAbout.ShowDialog()
+                OnActivated(EventArgs.Empty)
             Case Else
                 If Mainforms.CallingFormName = "ReloadDropDowns" Then
                     LoadDropDowns()
@@ -157,6 +165,7 @@ Public Class MainForm
                 frmMainView.Text = Me.Text
                 frmMainView.Owner = Me
                 frmMainView.ShowDialog()
+                OnActivated(EventArgs.Empty)
         End Select
     End Sub
     ''' <summary>

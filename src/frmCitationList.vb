@@ -42,7 +42,7 @@ Public Class frmCitationList
   ''' <remarks></remarks>
   Private Sub LoadCitations()
     ' The XMLData folder sits beside the executing assembly.
-    Dim currentdirectory As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase) & "\XMLData"
+    Dim currentdirectory As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) & "\XMLData"
     Dim filenames() As String
     Dim eachFileName As String
     Dim sCitationNbr As String

@@ -287,7 +287,7 @@ Public Class frmOptionsScreen
 
         ' The path is rebuilt from the running assembly's folder. It must match the path used in
         ' SetWakeupOff, or the None call there would not clear this registration.
-        Dim path As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+        Dim path As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
         path = path & "\PellaLia.exe"
         ' Passing None first removes every wake-up registration already held for this path, so the
         ' Wakeup call that follows leaves exactly one.
@@ -296,7 +296,7 @@ Public Class frmOptionsScreen
     End Sub
     Private Sub SetWakeupOff()
 
-        Dim path As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+        Dim path As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
         path = path & "\PellaLia.exe"
         ' None removes all event registrations for this path, which turns launch on wake-up off.
         Win32.CeRunAppAtEvent(path, NotificationEvent.None)

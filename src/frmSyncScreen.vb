@@ -176,7 +176,7 @@ Public Class frmSyncScreen
 
         Application.DoEvents()
 
-        Dim strFolder As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase) & "\XMLData"
+        Dim strFolder As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\XMLData"
         Dim strFile As String
         Dim sFiles() As String
         ' Only names starting with TICKET_ match, so files moved aside as DUP_TICKET_ or

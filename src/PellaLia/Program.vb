@@ -1,4 +1,4 @@
-Namespace PellaLia
+Namespace Global.PellaLia
 Class Program
     Friend Shared ScaleFactor As Single = 1.0F
 

@@ -169,7 +169,8 @@ Partial Public Class frmPrinterConnection
 
     ''' <summary>
     ''' Runs on the UI thread through Invoke in connectionIsClosed. "Yes" clears the citation and
-    ''' closes toward ValidatePlate. "No" only leaves the form open with Reprint enabled.
+    ''' closes toward ValidatePlate, or back to the Citation List when it was printed from there.
+    ''' "No" only leaves the form open with Reprint enabled.
     ''' </summary>
     Private Sub updateConnectButton(ByVal sender As Object, ByVal e As EventArgs)
         connectButton.Enabled = True
@@ -179,12 +180,12 @@ Partial Public Class frmPrinterConnection
         If res = MsgBoxResult.Yes Then
             DBUtil.ClearCitationInMemory(CitationInfo)
             CitationInfo.CurrentCitationNbr = ""
-            CitationInfo.CallingFormName = "MainForm"
             If CitationInfo.CallingFormName.Equals("CitationList") Then
                 CitationInfo.FormNameToShow = "CitationList"
             Else
                 CitationInfo.FormNameToShow = "ValidatePlate"
             End If
+            CitationInfo.CallingFormName = "MainForm"
 
             Try
                 Me.Close()

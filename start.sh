@@ -1,0 +1,11 @@
+#!/usr/bin/env bash
+# Builds and starts PellaLia under Mono with its stand-ins (see README.md). DISPLAY must name an X
+# server with a window manager. The stand-in printers write to run/printers, and the coredll
+# stand-in records wake-up registrations in run/coredll-events.txt.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build src/PellaLia.vbproj -nologo -v q
+mkdir -p run/printers
+export MONO_IOMAP=all MONO_REGISTRY_PATH="$PWD/stubs/registry" FONTCONFIG_FILE="$PWD/stubs/fonts.conf" \
+       ZEBRA_PRINTER_DIR="$PWD/run/printers" COREDLL_EVENTS="$PWD/run/coredll-events.txt"
+mono src/bin/Debug/net48/PellaLia.exe

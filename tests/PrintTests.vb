@@ -1,0 +1,47 @@
+Imports PellaLia
+
+Public Class PrintTests
+
+    <Theory>
+    <InlineData("~WITH HEADER~COMMENTS", "CitationList", "CitationList")>
+    <InlineData("TEST TICKET~~", "CitationReview", "ValidatePlate")>
+    Public Sub TheCitationInTheSessionIsPrintedOnTheChosenPrinter(ByVal notes3 As String, ByVal printedFrom As String, ByVal screenAfterYes As String)
+        TestData.Reset()
+        TestData.WriteAgencyAndPrinter(notes3)
+        Dim printers As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)).FullName
+        Environment.SetEnvironmentVariable("ZEBRA_PRINTER_DIR", printers)
+        Dim session As SessionVariables = SessionVariables.GetSingleton
+        session.LoginUserName = "jsmith"
+        UserPref.SaveUserPref(New UserPref With {.PRINTER_ID = 2})
+        session.CurrentCitationNbr = "26ETHH0100042"
+        session.CitationDate = #12/15/2026 9:30:00 AM#
+        session.PlateStateCode = "MI"
+        session.PlateNbr = "ABC123"
+        session.ViolationDesc = "EXPIRED METER"
+        session.ViolationFee = 25
+        session.LocationDesc = "MAIN ST"
+        session.CallingFormName = printedFrom
+
+        Using officer As New Screens
+            officer.Answers.Enqueue(DialogResult.Yes)
+            Using screen As New ZebraDevelopmentSDK.frmPrinterConnection
+                screen.ShowDialog()
+            End Using
+            Assert.Contains("print successfully", officer.Messages.Single())
+        End Using
+
+        Dim label As String = File.ReadAllText(Path.Combine(printers, "00225831AB12.prn"))
+        Assert.StartsWith("! 0 200 200 ", label)
+        Assert.Contains("Parking Citation # 26ETHH0100042", label)
+        Assert.Contains("MI ABC123", label)
+        Assert.Contains("Viol: EXPIRED METER", label)
+        Assert.Contains("Fine Amount: $25", label)
+        Assert.Matches("BARCODE 128 1 1 50 10 \d+ 26ETHH0100042", label)
+        Assert.Equal(notes3.Contains("WITH HEADER"), label.Contains("PARKING VIOLATION" & vbCrLf & "LEFT"))
+        Assert.Equal(notes3.Contains("TEST TICKET"), label.Contains("TEST CITATION... PLEASE VOID..."))
+        Assert.EndsWith("PRINT" & vbCrLf, label)
+        Assert.Equal(screenAfterYes, session.FormNameToShow)
+        Assert.Equal("", session.CurrentCitationNbr)
+    End Sub
+
+End Class
