@@ -31,6 +31,7 @@ Public Class PrintTests
         End Using
 
         Dim label As String = File.ReadAllText(Path.Combine(printers, "00225831AB12.prn"))
+        Directory.Delete(printers, True)
         Assert.StartsWith("! 0 200 200 ", label)
         Assert.Contains("Parking Citation # 26ETHH0100042", label)
         Assert.Contains("MI ABC123", label)

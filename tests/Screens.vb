@@ -11,6 +11,7 @@ Public NotInheritable Class Screens
     Public OnForm As Action(Of Form)
     Private ReadOnly _timer As New Timer With {.Interval = 100}
     Private ReadOnly _appeared As New List(Of Form)
+    Private ReadOnly _failures As New List(Of Exception)
 
     Public Sub New(Optional ByVal onForm As Action(Of Form) = Nothing)
         Me.OnForm = onForm
@@ -32,14 +33,23 @@ Public NotInheritable Class Screens
                 f.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
             ElseIf OnForm IsNot Nothing Then
                 ' Run apart from the tick, so that the message boxes of the steps are answered.
+                ' A step that fails closes its window, and the failure is thrown when the test ends.
                 Dim window As Form = f
-                f.BeginInvoke(New MethodInvoker(Sub() OnForm(window)))
+                f.BeginInvoke(New MethodInvoker(Sub()
+                                                    Try
+                                                        OnForm(window)
+                                                    Catch ex As Exception
+                                                        _failures.Add(ex)
+                                                        window.Close()
+                                                    End Try
+                                                End Sub))
             End If
         Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _timer.Dispose()
+        If _failures.Any Then Throw New AggregateException(_failures)
     End Sub
 
 End Class

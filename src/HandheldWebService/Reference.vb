@@ -20,7 +20,7 @@ Namespace HandheldWebService
         '''<remarks/>
         Public Sub New()
             MyBase.New
-            Me.Url = "http://172.16.160.106/HandheldCitationWS/DataManager.asmx"
+            Me.Url = Global.PellaLia.My.MySettings.Default.HandheldWebServiceUrl
         End Sub
         
         '''<remarks/>
