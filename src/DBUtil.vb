@@ -225,7 +225,7 @@ Public Class DBUtil
             objDevice.DEVICE_CD = objDS.Tables(0).Rows(0).Item("DEVICE_CD")
             objDevice.DEVICE_DESC = objDS.Tables(0).Rows(0).Item("DEVICE_DESC")
             Try 'handle nulls and change of datatype issue
-                objDevice.USER_ID = objDS.Tables(0).Rows(0).Item("DEVICE_USER_ID")
+                objDevice.USER_ID = objDS.Tables(0).Rows(0).Item("USER_ID")
             Catch ex As Exception
                 objDevice.USER_ID = 0
             End Try

@@ -59,9 +59,9 @@ Public Class MainForm
     End Sub
     ''' <summary>
     ''' Activated fires when this form is first shown, and ToggleShowPanels raises it again whenever
-    ''' a dialog that it opened closes (Mono does not raise it on that close). Each dialog can set
-    ''' FormNameToShow before closing, and this handler then shows the screen it chose, so this is
-    ''' the main navigation loop.
+    ''' a dialog that it opened closes (ActivateAgain; Mono does not raise it on that close). Each
+    ''' dialog can set FormNameToShow before closing, and this handler then shows the screen it
+    ''' chose, so this is the main navigation loop.
     ''' </summary>
     Private Sub MainForm_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
         Cursor.Current = Cursors.WaitCursor
@@ -77,6 +77,13 @@ Public Class MainForm
         Catch ex As Exception
         End Try
         Cursor.Current = Cursors.Default
+    End Sub
+    ''' <summary>
+    ''' Raises Activated once more, after the handler that showed the dialog has returned, as the
+    ''' device does when a dialog owned by this form closes.
+    ''' </summary>
+    Private Sub ActivateAgain()
+        BeginInvoke(New EventHandler(AddressOf MainForm_Activated), Me, EventArgs.Empty)
     End Sub
     Private Sub SetWakeupOn()
         Dim currentPath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
@@ -108,7 +115,8 @@ Public Class MainForm
                 frmLogin.Text = Me.Text
                 frmLogin.Owner = Me
                 frmLogin.ShowDialog()
-                OnActivated(EventArgs.Empty)
+                dsUserPref = UserPref.GetUserPref() 'the preferences of the officer who logged in
+                ActivateAgain()
             Case "ValidatePlate"
                 ShowPanel("ValidatePlate")
             Case "PlateInfoEntry"
@@ -126,37 +134,38 @@ Public Class MainForm
                 frmGenericViewer.Text = Me.Text
                 frmGenericViewer.Owner = Me
                 frmGenericViewer.ShowDialog()
-                OnActivated(EventArgs.Empty)
+                ActivateAgain()
             Case "PrintCitation"
                 Dim oPrnctn As New ZebraDevelopmentSDK.frmPrinterConnection
                 oPrnctn.Text = Me.Text
                 oPrnctn.Owner = Me
                 oPrnctn.ShowDialog()
-                OnActivated(EventArgs.Empty)
+                ActivateAgain()
             Case "CitationList"
                 frmCitations = New frmCitationList
                 frmCitations.Text = Me.Text
                 frmCitations.Owner = Me
                 frmCitations.ShowDialog()
-                OnActivated(EventArgs.Empty)
+                ActivateAgain()
             Case "SyncCitations"
                 frmSync = New frmSyncScreen
                 frmSync.Text = Me.Text
                 frmSync.Owner = Me
                 frmSync.ShowDialog()
-                OnActivated(EventArgs.Empty)
+                ActivateAgain()
             Case "UserPref"
                 frmOptions = New frmOptionsScreen
                 frmOptions.Text = Me.Text
                 frmOptions.Owner = Me
                 frmOptions.ShowDialog()
-                OnActivated(EventArgs.Empty)
+                dsUserPref = UserPref.GetUserPref() 'the preferences just saved
+                ActivateAgain()
             Case "About"
                 frmAbout = New frmAboutScreen
                 frmAbout.Text = Me.Text
                 frmAbout.Owner = Me
                 frmAbout.ShowDialog()
-                OnActivated(EventArgs.Empty)
+                ActivateAgain()
             Case Else
                 If Mainforms.CallingFormName = "ReloadDropDowns" Then
                     LoadDropDowns()
@@ -165,7 +174,7 @@ Public Class MainForm
                 frmMainView.Text = Me.Text
                 frmMainView.Owner = Me
                 frmMainView.ShowDialog()
-                OnActivated(EventArgs.Empty)
+                ActivateAgain()
         End Select
     End Sub
     ''' <summary>
@@ -207,6 +216,7 @@ Public Class MainForm
         End Select
     End Sub
     Private Sub LoadScreenValues(ByVal sPanelName As String)
+        ' The lists' values are text (ReadXml makes every column a string), so IDs are set as text.
         Select Case sPanelName
             Case "ValidatePlate"
                 ' An empty citation number means a new citation, so every entry field on all
@@ -243,7 +253,7 @@ Public Class MainForm
                     ' whose description is "Michigan" is used. The Catch also covers dsUserPref
                     ' being Nothing.
                     If dsUserPref.PLATE_STATE_ID > 0 Then
-                        ddValPlateState.SelectedValue = dsUserPref.PLATE_STATE_ID
+                        ddValPlateState.SelectedValue = dsUserPref.PLATE_STATE_ID.ToString
                     Else
                         ' SelectedValue is only set when the list has items, so a failed bind does
                         ' not raise here.
@@ -258,15 +268,15 @@ Public Class MainForm
                 End Try
             Case "PlateInfo"
                 txtPlateNbr.Text = Mainforms.PlateNbr.ToUpper
-                If Mainforms.PlateStateID > 0 Then ddPlateState.SelectedValue = Mainforms.PlateStateID
+                If Mainforms.PlateStateID > 0 Then ddPlateState.SelectedValue = Mainforms.PlateStateID.ToString
                 ' Values already in the session take precedence. User preference defaults apply
                 ' only to fields not yet chosen.
                 If Not Mainforms.PlateTypeCode.Trim.Equals("") Then
-                    ddPlateType.SelectedValue = Mainforms.PlateTypeID
+                    ddPlateType.SelectedValue = Mainforms.PlateTypeID.ToString
                 Else
                     Try
                         If dsUserPref.PLATE_TYPE_ID > 0 Then
-                            ddPlateType.SelectedValue = dsUserPref.PLATE_TYPE_ID
+                            ddPlateType.SelectedValue = dsUserPref.PLATE_TYPE_ID.ToString
                         End If
                     Catch ex As Exception
                     End Try
@@ -287,22 +297,22 @@ Public Class MainForm
                 End If
             Case "VehicleInfo"
                 If Not Mainforms.VehMakeCode.Trim.Equals("") AndAlso Mainforms.VehMakeID > 0 Then
-                    ddMake.SelectedValue = Mainforms.VehMakeID
+                    ddMake.SelectedValue = Mainforms.VehMakeID.ToString
                     'bind models based on the veh make selection
                     Dim dsModelDropClass As String = "XMLData\VEHICLE_MODEL_" & Mainforms.VehMakeCode
                     Dim strModelBindError As String = DBUtil.BindDropdown(dsModelDropClass, ddModel, "CODE_ID", "DESCRIPTION")
                     If strModelBindError.Length > 0 Then
                         lblVehicleInfoHdr.Text = strModelBindError
                     End If
-                    If Mainforms.VehModelID > 0 Then ddModel.SelectedValue = Mainforms.VehModelID
+                    If Mainforms.VehModelID > 0 Then ddModel.SelectedValue = Mainforms.VehModelID.ToString
                 End If
-                If Not Mainforms.VehColorCode.Trim.Equals("") Then ddColor.SelectedValue = Mainforms.VehColorID
+                If Not Mainforms.VehColorCode.Trim.Equals("") Then ddColor.SelectedValue = Mainforms.VehColorID.ToString
                 If Not Mainforms.VehStyleCode.Trim.Equals("") Then
-                    ddStyle.SelectedValue = Mainforms.VehStyleID
+                    ddStyle.SelectedValue = Mainforms.VehStyleID.ToString
                 Else
                     Try
                         If dsUserPref.VEH_STYLE_ID > 0 Then
-                            ddStyle.SelectedValue = dsUserPref.VEH_STYLE_ID
+                            ddStyle.SelectedValue = dsUserPref.VEH_STYLE_ID.ToString
                         End If
                     Catch ex As Exception
                     End Try
@@ -312,13 +322,13 @@ Public Class MainForm
                     ' Setting the selection raises ddViolation_SelectedIndexChanged, which
                     ' overwrites both fee boxes from the table. The session values are written
                     ' after it, so they win.
-                    ddViolation.SelectedValue = Mainforms.ViolationID
+                    ddViolation.SelectedValue = Mainforms.ViolationID.ToString
                     txtViolationFee.Text = Mainforms.ViolationFee
                     txtViolationFeeDesc.Text = Mainforms.ViolationFeeDesc
                 Else
                     Try
                         If dsUserPref.VIOLATION_ID > 0 Then
-                            ddViolation.SelectedValue = dsUserPref.VIOLATION_ID
+                            ddViolation.SelectedValue = dsUserPref.VIOLATION_ID.ToString
                             txtViolationFee.Text = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\HH_VIOLATION_TB"), "VIOLATION_ID", dsUserPref.VIOLATION_ID, "FEE_AMT")
                             txtViolationFeeDesc.Text = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\HH_VIOLATION_TB"), "VIOLATION_ID", dsUserPref.VIOLATION_ID, "FEE_DESC")
                         End If
@@ -331,11 +341,11 @@ Public Class MainForm
                 txtViolationFeeDesc.Enabled = False
             Case "LocationInfo"
                 If Mainforms.LocationID > 0 Then
-                    ddLocation.SelectedValue = Mainforms.LocationID
+                    ddLocation.SelectedValue = Mainforms.LocationID.ToString
                 Else
                     Try
                         If dsUserPref.LOCATION_ID > 0 Then
-                            ddLocation.SelectedValue = dsUserPref.LOCATION_ID
+                            ddLocation.SelectedValue = dsUserPref.LOCATION_ID.ToString
                         End If
                     Catch ex As Exception
                     End Try

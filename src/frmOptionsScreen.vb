@@ -75,12 +75,13 @@ Public Class frmOptionsScreen
         Try
             userPreference = UserPref.GetUserPref()
 
-            ' An ID of 0 means nothing was saved; Save writes 0 when a list has no selection.
+            ' An ID of 0 means nothing was saved; Save writes 0 when a list has no selection. The
+            ' lists' values are text, so the IDs are set as text.
             If userPreference.PLATE_STATE_ID > 0 Then
-                ddPlateState.SelectedValue = userPreference.PLATE_STATE_ID
+                ddPlateState.SelectedValue = userPreference.PLATE_STATE_ID.ToString
             End If
             If userPreference.PLATE_TYPE_ID > 0 Then
-                ddPlateType.SelectedValue = userPreference.PLATE_TYPE_ID
+                ddPlateType.SelectedValue = userPreference.PLATE_TYPE_ID.ToString
             End If
             ' The year list holds plain strings with no value member, so it is restored by text,
             ' not by SelectedValue.
@@ -88,19 +89,19 @@ Public Class frmOptionsScreen
                 ddYear.Text = userPreference.PLATE_EXP_YEAR
             End If
             If userPreference.VEH_STYLE_ID > 0 Then
-                ddStyle.SelectedValue = userPreference.VEH_STYLE_ID
+                ddStyle.SelectedValue = userPreference.VEH_STYLE_ID.ToString
             End If
             If userPreference.VIOLATION_ID > 0 Then
-                ddViolation.SelectedValue = userPreference.VIOLATION_ID
+                ddViolation.SelectedValue = userPreference.VIOLATION_ID.ToString
             End If
             If userPreference.LOCATION_ID > 0 Then
-                ddLocation.SelectedValue = userPreference.LOCATION_ID
+                ddLocation.SelectedValue = userPreference.LOCATION_ID.ToString
             End If
             If userPreference.COMMENT_ID > 0 Then
-                ddComment.SelectedValue = userPreference.COMMENT_ID
+                ddComment.SelectedValue = userPreference.COMMENT_ID.ToString
             End If
             If userPreference.PRINTER_ID > 0 Then
-                ddPrinter.SelectedValue = userPreference.PRINTER_ID
+                ddPrinter.SelectedValue = userPreference.PRINTER_ID.ToString
             End If
             ' Any positive value counts as on.
             If userPreference.RUN_ON_WAKEUP > 0 Then

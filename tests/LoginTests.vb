@@ -32,7 +32,7 @@ Public Class LoginTests
     <Fact>
     Public Sub AfterSetupTheDeviceUserLogsInWithTheRightPassword()
         TestData.Reset()
-        TestData.WriteDeviceAndUsers()
+        TestData.CopyAgencyData()
         Using officer As New Screens
             Dim chosenUser As Object = Nothing
             Dim errors As New List(Of String)
@@ -54,16 +54,15 @@ Public Class LoginTests
             Assert.Equal({"Invalid password.", "Username Required.", "Password Required."}, errors)
             Assert.Equal("UserPref", nextScreen)
             Assert.Contains("preference not found", officer.Messages.Single())
-            Assert.Equal(12, SessionVariables.GetSingleton.LoginUserID)
+            Assert.Equal(101, SessionVariables.GetSingleton.LoginUserID)
         End Using
     End Sub
 
     <Fact>
     Public Sub AnOfficerWithSavedPreferencesGoesToTheMainMenu()
         TestData.Reset()
-        TestData.WriteDeviceAndUsers()
-        SessionVariables.GetSingleton.LoginUserName = "jsmith"
-        UserPref.SaveUserPref(New UserPref With {.PLATE_STATE_ID = 23})
+        TestData.CopyAgencyData()
+        TestData.SaveDefaults("jsmith")
         Using officer As New Screens
             Dim nextScreen = RunLogin(officer, Sub(login)
                                                    login.txtPassword.Text = TestData.Password

@@ -7,12 +7,15 @@ Public Class PrintTests
     <InlineData("TEST TICKET~~", "CitationReview", "ValidatePlate")>
     Public Sub TheCitationInTheSessionIsPrintedOnTheChosenPrinter(ByVal notes3 As String, ByVal printedFrom As String, ByVal screenAfterYes As String)
         TestData.Reset()
-        TestData.WriteAgencyAndPrinter(notes3)
+        TestData.CopyAgencyData()
+        Dim agency As XElement = XElement.Load(Path.Combine(TestData.Folder, "HH_AGENCY_TB.xml"))
+        agency.Descendants("NOTES3").Single.Value = notes3
+        agency.Save(Path.Combine(TestData.Folder, "HH_AGENCY_TB.xml"))
         Dim printers As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)).FullName
         Environment.SetEnvironmentVariable("ZEBRA_PRINTER_DIR", printers)
         Dim session As SessionVariables = SessionVariables.GetSingleton
+        TestData.SaveDefaults("jsmith")
         session.LoginUserName = "jsmith"
-        UserPref.SaveUserPref(New UserPref With {.PRINTER_ID = 2})
         session.CurrentCitationNbr = "26ETHH0100042"
         session.CitationDate = #12/15/2026 9:30:00 AM#
         session.PlateStateCode = "MI"

@@ -1,14 +1,14 @@
 Imports PellaLia
 
 ''' <summary>
-''' The program's data folder beside PellaLia.exe, and the one small agency that the tests write
-''' into it: agency ET, device HH01 (the registry stand-in's name), officer jsmith, password
-''' "secret".
+''' The program's data folder beside PellaLia.exe, and the agency that the server's stand-in holds
+''' (stubs/HandheldServer/Data): agency ET, device HH01 (the registry stand-in's name), officers
+''' jsmith (USER_ID 101, password ticket1) and mjones (102, ticket2, may not void).
 ''' </summary>
 Public Module TestData
 
     Public ReadOnly Folder As String = Path.Combine(Path.GetDirectoryName(GetType(DBUtil).Assembly.Location), "XMLData")
-    Public Const Password As String = "secret"
+    Public Const Password As String = "ticket1"
 
     ''' <summary>
     ''' Empties the data folder but for the files that ship with the program, and starts a new
@@ -21,47 +21,46 @@ Public Module TestData
         GetType(SessionVariables).GetField("HH_Variables", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
     End Sub
 
-    Public Sub Save(ByVal table As XElement)
-        table.Save(Path.Combine(Folder, table.Elements.First.Name.LocalName & ".xml"))
-    End Sub
-
-    Public Sub WriteDeviceAndUsers()
-        Save(<ds_HH_DEVICE_TB>
-                 <HH_DEVICE_TB ROW_ID="7">
-                     <AGENCY_CD>ET</AGENCY_CD><DEVICE_ID>7</DEVICE_ID><DEVICE_CD>HH01</DEVICE_CD><DEVICE_DESC>Handheld 1</DEVICE_DESC>
-                     <USER_ID>12</USER_ID><ACTIVE_IND>Y</ACTIVE_IND><LAST_TICKET_SYNC_DATE>2026-12-01T08:00:00</LAST_TICKET_SYNC_DATE>
-                     <LAST_TICKET_NBR_SYNC>41</LAST_TICKET_NBR_SYNC><LAST_LOOKUP_SYNC_DATE>2026-12-01T08:00:00</LAST_LOOKUP_SYNC_DATE>
-                 </HH_DEVICE_TB>
-             </ds_HH_DEVICE_TB>)
-        Save(<ds_HH_USER_TB>
-                 <HH_USER_TB ROW_ID="JSMITH">
-                     <ID>JSMITH</ID><DESCRIPTION>Smith, John</DESCRIPTION><AGENCY_CD>ET</AGENCY_CD><USER_ID>12</USER_ID>
-                     <USERNAME>jsmith</USERNAME><PASSWORD><%= Encrypt.EncStr(Password) %></PASSWORD><LAST_NAME>Smith</LAST_NAME>
-                     <BADGE_NBR>417</BADGE_NBR><DISABLE_VOID_FOR_USER_IND>N</DISABLE_VOID_FOR_USER_IND>
-                 </HH_USER_TB>
-             </ds_HH_USER_TB>)
+    ''' <summary>
+    ''' Puts the agency's tables into the data folder, as the first sync does.
+    ''' </summary>
+    Public Sub CopyAgencyData()
+        For Each sFile As String In Directory.GetFiles(Path.Combine(Path.GetDirectoryName(Folder), "Data"))
+            If Not sFile.EndsWith("HH_SYNC_MONITOR_TB.xml") Then File.Copy(sFile, Path.Combine(Folder, Path.GetFileName(sFile)))
+        Next
     End Sub
 
     ''' <summary>
-    ''' The agency row, with its fields in the order that the print screen reads them, and the
-    ''' printer CODE_ID 2 at Bluetooth address 00:22:58:31:AB:12.
+    ''' Saves the officer's defaults as Options does: Michigan, passenger plate, 2027, sedan,
+    ''' expired meter, City Hall Lot, tires chalked, printer RW1.
     ''' </summary>
-    Public Sub WriteAgencyAndPrinter(ByVal notes3 As String)
-        Save(<ds_HH_AGENCY_TB>
-                 <HH_AGENCY_TB AGENCY_CD="ET">
-                     <AGENCY_NAME>Example Township</AGENCY_NAME><AGENCY_DESC_1>Ordinance Enforcement</AGENCY_DESC_1><AGENCY_DESC_2></AGENCY_DESC_2>
-                     <ADDRESS_LINE_1>100 Main St</ADDRESS_LINE_1><ADDRESS_LINE_2></ADDRESS_LINE_2><CITY_NM>Example</CITY_NM><STATE_CD>MI</STATE_CD>
-                     <ZIP_CD>48000</ZIP_CD><PHONE_NBR>555-0100</PHONE_NBR><COURT_ID>3</COURT_ID><NOTES1></NOTES1><NOTES2>Parking Citation</NOTES2>
-                     <CREATED_BY>1</CREATED_BY><CREATED_DT>2026-01-01T00:00:00</CREATED_DT><ACTIVE_IND>Y</ACTIVE_IND>
-                     <USE_PAYMENT_SYSTEM_IND>N</USE_PAYMENT_SYSTEM_IND><PAYMENT_URL_TXT></PAYMENT_URL_TXT><NOTES3><%= notes3 %></NOTES3>
-                 </HH_AGENCY_TB>
-             </ds_HH_AGENCY_TB>)
-        Save(<ds_ZEBRA_PRINTER>
-                 <ZEBRA_PRINTER CODE_CD="P2">
-                     <CODE_ID>2</CODE_ID><CODE_DESC>Zebra RW 420</CODE_DESC><DESCRIPTION>P2 - Zebra RW 420</DESCRIPTION>
-                     <PRINTER_MAC_ADDRESS>00:22:58:31:AB:12</PRINTER_MAC_ADDRESS>
-                 </ZEBRA_PRINTER>
-             </ds_ZEBRA_PRINTER>)
+    Public Sub SaveDefaults(ByVal userName As String, Optional ByVal runOnWakeup As Integer = 0)
+        Dim session As SessionVariables = SessionVariables.GetSingleton
+        Dim sessionUser As String = session.LoginUserName
+        session.LoginUserName = userName
+        UserPref.SaveUserPref(New UserPref With {.PLATE_STATE_ID = 23, .PLATE_TYPE_ID = 1, .PLATE_EXP_YEAR = "2027", .VEH_STYLE_ID = 1,
+                                                 .VIOLATION_ID = 1, .LOCATION_ID = 2, .COMMENT_ID = 1, .PRINTER_ID = 1, .RUN_ON_WAKEUP = runOnWakeup})
+        session.LoginUserName = sessionUser
     End Sub
+
+    ''' <summary>
+    ''' Saves a whole citation file, as the citation screens do.
+    ''' </summary>
+    Public Sub SaveCitation(ByVal citationNbr As String, ByVal userId As Integer)
+        Dim ticket As New Citation
+        For Each textProperty In GetType(Citation).GetProperties.Where(Function(p) p.PropertyType Is GetType(String))
+            textProperty.SetValue(ticket, "")
+        Next
+        ticket.AGENCY_CD = "ET"
+        ticket.HH_CITATION_NBR = citationNbr
+        ticket.USER_ID = userId
+        ticket.VOID_IND = "N"
+        ticket.VEH_PLATE_NBR = "XYZ" & userId
+        Citation.SaveCitation(ticket)
+    End Sub
+
+    Public Function Field(ByVal fileName As String, ByVal element As String) As String
+        Return XElement.Load(Path.Combine(Folder, fileName)).Descendants(element).First.Value
+    End Function
 
 End Module
