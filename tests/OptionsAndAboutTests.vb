@@ -2,7 +2,7 @@ Imports PellaLia
 
 Public Class OptionsAndAboutTests
 
-    Private Shared Sub Show(ByVal officer As Screens, ByVal screen As Form)
+    Private Shared Sub Show(ByVal screen As Form)
         Using screen
             screen.ShowDialog()
         End Using
@@ -24,7 +24,7 @@ Public Class OptionsAndAboutTests
                                          options.chkRunAppOnWakeUp.Checked = True
                                          options.mnuitmSave.PerformClick()
                                      End Sub)
-            Show(officer, New frmOptionsScreen)
+            Show(New frmOptionsScreen)
             Assert.Equal({"23", "1", "1", "1", "2", "1", "1", "2027"}, shown)
             Assert.Equal("User preference saved successfully.", officer.Messages.Single())
         End Using
@@ -38,7 +38,7 @@ Public Class OptionsAndAboutTests
                                          options.chkRunAppOnWakeUp.Checked = False
                                          options.mnuItmClear.PerformClick()
                                      End Sub)
-            Show(officer, New frmOptionsScreen)
+            Show(New frmOptionsScreen)
         End Using
         Assert.Equal({"2", "True"}, shown)
         Assert.Equal({"0", "0", "0"}, {"PLATE_STATE_ID", "PRINTER_ID", "RUN_ON_WAKEUP"}.Select(Function(e) TestData.Field("USER_PREF_jsmith.xml", e)))
@@ -54,7 +54,7 @@ Public Class OptionsAndAboutTests
                                          copyright = DirectCast(f, frmAboutScreen).lblCopyRight.Text
                                          DirectCast(f, frmAboutScreen).mnuItmClose.PerformClick()
                                      End Sub)
-            Show(officer, New frmAboutScreen)
+            Show(New frmAboutScreen)
         End Using
         Assert.Equal("© " & Now.Year & " Example Township", copyright)
         Assert.Equal("MainForm", SessionVariables.GetSingleton.FormNameToShow)

@@ -44,7 +44,7 @@ Public Class SyncTests
             For Each monitored As XElement In XElement.Load(Path.Combine(server.DataFolder, "HH_SYNC_MONITOR_TB.xml")).Elements
                 Assert.True(File.Exists(Local(monitored.Element("TABLE_NAME").Value & ".xml")), monitored.Element("TABLE_NAME").Value)
             Next
-            Assert.Equal("HH01", XElement.Load(Local("HH_DEVICE_TB.xml")).Elements.Single.Element("DEVICE_CD").Value)
+            Assert.Equal("HH01", TestData.Field("HH_DEVICE_TB.xml", "DEVICE_CD"))
             Dim session As SessionVariables = SessionVariables.GetSingleton
             Assert.Equal({"Login", "ReloadDropDowns", "0"}, {session.FormNameToShow, session.CallingFormName, session.LoginUserID.ToString})
 
@@ -76,7 +76,7 @@ Public Class SyncTests
             Assert.True(File.Exists(Path.Combine(server.DataFolder, "CITATIONS", "26ETHH0100012.xml")))
             Assert.Contains("Uploaded 1 of 1  citations.", progress)
             Assert.Contains("No data downloaded.", progress)
-            Assert.Equal("12", XElement.Load(Local("HH_DEVICE_TB.xml")).Elements.Single.Element("LAST_TICKET_NBR_SYNC").Value)
+            Assert.Equal("12", TestData.Field("HH_DEVICE_TB.xml", "LAST_TICKET_NBR_SYNC"))
 
             Citation.SaveCitation(New Citation With {.AGENCY_CD = "ET", .HH_CITATION_NBR = "26ETHH0100012"})
             Dim violations As XElement = XElement.Load(Path.Combine(server.DataFolder, "HH_VIOLATION_TB.xml"))
