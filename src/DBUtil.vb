@@ -139,8 +139,8 @@ Public Class DBUtil
     End Function
 
     ''' <summary>
-    ''' Returns a message only when the file is missing. Every other failure returns "", which is
-    ''' the same value as success.
+    ''' Returns "" on success, else a message: the file is missing, or the error that reading or
+    ''' binding it raised.
     ''' </summary>
     Public Shared Function BindDropdown(ByVal sXMLPath As String, _
         ByRef cbo As ComboBox, _
@@ -163,7 +163,7 @@ Public Class DBUtil
             cbo.SelectedIndex = -1
             Return ""
         Catch ex As Exception
-            Return ""
+            Return ex.Message
         Finally
         End Try
     End Function
@@ -202,7 +202,7 @@ Public Class DBUtil
             cbo.SelectedIndex = -1
             Return ""
         Catch ex As Exception
-            Return ""
+            Return ex.Message
         Finally
 
         End Try
@@ -235,8 +235,10 @@ Public Class DBUtil
             Dim iTicketNbr As Integer = objDS.Tables(0).Rows(0).Item("LAST_TICKET_NBR_SYNC")
             'increment the last ticket nbr field
             objDevice.LAST_TICKET_NBR_SYNC = iTicketNbr + 1
-            ' Fields not copied above (HH_UNIQUE_DEVICE_ID, CREATED_*, UPDATED_*) are written with
-            ' their default values by SaveDevice.
+            ' The fields that the number does not change are kept as the file holds them.
+            For Each sField As String In New String() {"HH_UNIQUE_DEVICE_ID", "CREATED_BY", "CREATED_DT", "UPDATED_BY", "UPDATED_DT"}
+                If objDS.Tables(0).Columns.Contains(sField) Then CallByName(objDevice, sField, CallType.Let, objDS.Tables(0).Rows(0).Item(sField))
+            Next
             If Device.SaveDevice(objDevice) Then
                 'format
                 '08SCCPD00001 - YR (2 digits) - 08 + AGENCY_CD - SC + DEVICE_CD - CPD + LAST_TICKET_NBR_SYNC (pad zeros on left - 00001)
@@ -262,6 +264,7 @@ Public Class DBUtil
         CitationInfo.CitationDate = "1/1/1900"
         CitationInfo.PlateStateID = 0
         CitationInfo.PlateStateCode = ""
+        CitationInfo.PlateStateDesc = ""
         CitationInfo.PlateTypeID = 0
         CitationInfo.PlateTypeCode = ""
         CitationInfo.PlateTypeDesc = ""
@@ -283,8 +286,11 @@ Public Class DBUtil
         CitationInfo.ViolationDesc = ""
         CitationInfo.ViolationFee = 0.0
         CitationInfo.LocationID = 0
+        CitationInfo.LocationCode = ""
         CitationInfo.LocationDesc = ""
         CitationInfo.LocationMeterNbr = ""
+        CitationInfo.LocationCommentsID = 0
+        CitationInfo.LocationCommentsCode = ""
         CitationInfo.LocationCommentsDesc = ""
         CitationInfo.PrivateCommentsDesc = ""
         CitationInfo.PublicCommentsDesc = ""
@@ -297,6 +303,7 @@ Public Class DBUtil
     ''' this order. Fields already set before a failure keep their new values.
     ''' </summary>
     Public Shared Function LoadCitationInMemory(ByRef CitationInfo As SessionVariables, ByVal sCitationNbr As String) As String
+        Dim reader As Xml.XmlTextReader = Nothing
         Try
             'load citation info based on th selected citation number
             'if other programs use this function then you will 
@@ -304,7 +311,7 @@ Public Class DBUtil
             Dim sFilePath As String = DBUtil.GetXmlPath("XMLData\TICKET_" & sCitationNbr)
             Dim sTempString As String
 
-            Dim reader As New Xml.XmlTextReader(sFilePath)
+            reader = New Xml.XmlTextReader(sFilePath)
             reader.WhitespaceHandling = Xml.WhitespaceHandling.None
             ' These two reads step past the XML declaration and the root start tag, so the file is
             ' expected to begin with a declaration.
@@ -368,6 +375,7 @@ Public Class DBUtil
             reader = Nothing
             Return "Success"
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
             Return "Error: " & ex.Message
         End Try
     End Function

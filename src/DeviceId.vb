@@ -79,10 +79,12 @@ Public Class DeviceId
         Updata = 20
 
         ' Version 1 is the application-specific kind listed in the constants above, and AppData
-        ' seeds it. The return value is not checked.
-        GetDeviceUniqueID(AppData, AppDataSize, _
+        ' seeds it. A failed call (a result other than S_OK, 0) gives no ID: "".
+        If GetDeviceUniqueID(AppData, AppDataSize, _
              1, deviceIDOuput, _
-             Updata)
+             Updata) <> 0 Then
+            Return ""
+        End If
 
         ' Each byte becomes two lowercase hex characters, with a dash before bytes 4, 6, 8 and 10.
         ' Bytes 00 to 13 hex give "00010203-0405-0607-0809-0a0b0c0d0e0f10111213", which is 44

@@ -3,12 +3,11 @@ Imports System.Xml.Serialization
 Imports System.IO
 
 ''' <summary>
-''' One lookup record stored through XmlSerializer. XML_FILENAME is relative and not passed through
-''' GetXmlPath, so it resolves against the process's current directory rather than the assembly
-''' folder used by Device.
+''' One lookup record stored through XmlSerializer in HH_LU_MISC_TB.xml, in the assembly folder's
+''' XMLData, as Device is.
 ''' </summary>
 Public Class LookupData
-    Public Shared XML_FILENAME As String = "XMLData\HH_LU_MISC_TB.xml"
+    Public Shared XML_FILENAME As String = DBUtil.GetXmlPath("XMLData\HH_LU_MISC_TB")
 
     Private _AGENCY_CD As String
     Private _CODE_TYPE_CD As String

@@ -63,6 +63,6 @@ Public Module Win32
     ByVal dwFlags As UInteger) As Boolean
     End Function
 
-    Public Declare Auto Function SendMessage Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal Msg As UInteger, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
+    Public Declare Auto Function SendMessage Lib "coredll.dll" (ByVal hWnd As IntPtr, ByVal Msg As UInteger, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
 
 End Module

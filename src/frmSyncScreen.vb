@@ -95,8 +95,12 @@ Public Class frmSyncScreen
                     Exit Sub
 
                 End If
+                ' Citations upload before the local device row is checked and before lookup tables are
+                ' downloaded.
+                CheckCitationsToUpload()
             Catch ex As Exception
-                ' Any exception from the call is reported as a connection problem.
+                ' Any exception from the calls, validating or uploading, is reported as a connection
+                ' problem.
                 MsgBox("Problem with connecting to the server!!! Please make sure handheld is docked in the cradle or there is a valid wireless connection. ", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Validate Device")
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 btnStartSync.Enabled = True
@@ -106,9 +110,6 @@ Public Class frmSyncScreen
                 Exit Sub
             End Try
 
-            ' Citations upload before the local device row is checked and before lookup tables are
-            ' downloaded.
-            CheckCitationsToUpload()
             Dim nRowID As Integer = CInt(DbUtil.GetFieldValue(HH_DEVICE_XML_FNAME, "DEVICE_CD", Registry.GetValue("HKEY_LOCAL_MACHINE\Ident", "Name", "0000"), "DEVICE_ID"))
             ' A DEVICE_ID of 0 is treated as an unknown device, and lookup download is skipped.
             If nRowID = 0 Then
@@ -161,7 +162,11 @@ Public Class frmSyncScreen
 
         End If
 
-        CheckLookupDataToSync()
+        Try
+            CheckLookupDataToSync()
+        Catch ex As Exception
+            MsgBox("Problem with connecting to the server!!! Please make sure handheld is docked in the cradle or there is a valid wireless connection. ", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Download Tables")
+        End Try
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
@@ -203,8 +208,13 @@ Public Class frmSyncScreen
             Dim ws As New PellaLia.HandheldWebService.Service
             Dim lookupResultUploadCitation As New PellaLia.HandheldWebService.LookupInfo()
             Dim xmlTicketDoc As New XmlDocument()
-            xmlTicketDoc.Load(strFile)
-            lookupResultUploadCitation = ws.UploadTicket(LoginValues.AgencyCode, strHandheldDeviceID, xmlTicketDoc.OuterXml, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+            Try
+                xmlTicketDoc.Load(strFile)
+                lookupResultUploadCitation = ws.UploadTicket(LoginValues.AgencyCode, strHandheldDeviceID, xmlTicketDoc.OuterXml, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+            Catch ex As XmlException
+                ' A malformed ticket file is not sent; it is moved aside below as ERR_TICKET_.
+                lookupResultUploadCitation.ErrorMsg = "Error: " & ex.Message
+            End Try
 
             If (lookupResultUploadCitation.SuccessInd) Then
                 CurUploadCount += 1
@@ -284,6 +294,9 @@ Public Class frmSyncScreen
             MsgBox(subEx.Message, MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, "Download Sync Monitor")
             Exit Sub
         End Try
+        ' The sync date moves on only when the monitor and every table it lists came down, so that
+        ' missed changes are asked for again at the next sync.
+        Dim bDownloadFailed As Boolean = Not lookupResultSyncMonitor.SuccessInd
 
         If lookupResultSyncMonitor.SuccessInd AndAlso Not lookupResultSyncMonitor.LookupData Is Nothing Then
             Dim ds_SyncMonitor As New DataSet()
@@ -347,6 +360,7 @@ Public Class frmSyncScreen
                 Else
                     ' A success with no data leaves the local file unchanged and logs nothing.
                     If Not lookupResultDownloadTable.SuccessInd Then
+                        bDownloadFailed = True
                         lstProgress.Items.Add("Error: " & dr("TABLE_NAME").ToString().ToUpper() & " copy.")
                         MsgBox("There was an error downloading " & dr("TABLE_NAME").ToString().ToUpper() & " >> " & lookupResultDownloadTable.ErrorMsg & vbCrLf & "Please call RALTANOR support. ", _
                         MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Download Error")
@@ -364,8 +378,8 @@ Public Class frmSyncScreen
         End If
 
         'UPDATE LOOKUP SYNC DATETIME
-        lookupResultSyncMonitor = ws.UpdateSyncDate(LoginValues.AgencyCode, strHandheldDeviceID, "LAST_LOOKUP_SYNC_DATE", LoginValues.LoginUserName, LoginValues.LoginPassword)
-        If lookupResultSyncMonitor.SuccessInd AndAlso Not lookupResultSyncMonitor.LookupData Is Nothing Then
+        If Not bDownloadFailed Then lookupResultSyncMonitor = ws.UpdateSyncDate(LoginValues.AgencyCode, strHandheldDeviceID, "LAST_LOOKUP_SYNC_DATE", LoginValues.LoginUserName, LoginValues.LoginPassword)
+        If Not lookupResultSyncMonitor.SuccessInd Then
             lstProgress.Items.Add("Error updating look up sync date.")
         Else
             'DOWNLOAD HH_DEVICE_TB (VALIDATE DEVICE)
@@ -400,6 +414,8 @@ Public Class frmSyncScreen
 
 
     Private Sub lstProgress_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstProgress.SelectedIndexChanged
+        ' Clearing the list leaves no line chosen.
+        If lstProgress.SelectedItem Is Nothing Then Exit Sub
         lblProgress.Text = lstProgress.SelectedItem.ToString()
         Application.DoEvents()
     End Sub

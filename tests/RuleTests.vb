@@ -9,7 +9,21 @@ Public Class RuleTests
         TestData.CopyAgencyData()
         Assert.Equal(Now.ToString("yy") & "ETHH0100001", DBUtil.GenerateCitationNbr())
         Assert.Equal(Now.ToString("yy") & "ETHH0100002", DBUtil.GenerateCitationNbr())
-        Assert.Equal({"2", "101"}, {TestData.Field("HH_DEVICE_TB.xml", "LAST_TICKET_NBR_SYNC"), TestData.Field("HH_DEVICE_TB.xml", "USER_ID")})
+        Assert.Equal({"2", "101", "7"}, {TestData.Field("HH_DEVICE_TB.xml", "LAST_TICKET_NBR_SYNC"), TestData.Field("HH_DEVICE_TB.xml", "USER_ID"), TestData.Field("HH_DEVICE_TB.xml", "CREATED_BY")})
+        Assert.StartsWith("2025-06-01T08:00:00", TestData.Field("HH_DEVICE_TB.xml", "CREATED_DT"))
+    End Sub
+
+    <Fact>
+    Public Sub MiscLookupDataIsKeptBesideTheProgramWhateverTheWorkingFolder()
+        TestData.Reset()
+        Dim workingFolder As String = Directory.GetCurrentDirectory()
+        Directory.SetCurrentDirectory(Path.GetTempPath())
+        Try
+            LookupData.SaveLookupData(New LookupData With {.CODE_CD = "MISC"})
+        Finally
+            Directory.SetCurrentDirectory(workingFolder)
+        End Try
+        Assert.True(File.Exists(Path.Combine(TestData.Folder, "HH_LU_MISC_TB.xml")))
     End Sub
 
     <Fact>

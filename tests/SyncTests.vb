@@ -21,15 +21,15 @@ Public Class SyncTests
         Return progress
     End Function
 
-    Private Sub FirstSetup(ByVal officer As Screens, ByVal agencyCode As String)
+    Private Function FirstSetup(ByVal officer As Screens, ByVal agencyCode As String) As List(Of String)
         Dim session As SessionVariables = SessionVariables.GetSingleton
         session.AgencyCode = "XX"
         session.LoginUserName = "XXSETUPUSER"
-        RunSync(officer, Sub(sync)
-                             sync.ddAgency.SelectedValue = agencyCode
-                             sync.btnStartSync.PerformClick()
-                         End Sub)
-    End Sub
+        Return RunSync(officer, Sub(sync)
+                                    sync.ddAgency.SelectedValue = agencyCode
+                                    sync.btnStartSync.PerformClick()
+                                End Sub)
+    End Function
 
     Private Function Local(ByVal fileName As String) As String
         Return Path.Combine(TestData.Folder, fileName)
@@ -88,15 +88,33 @@ Public Class SyncTests
             Assert.Contains("Uploaded 0 of 1  citations.", progress)
             Assert.Equal({"HH_VIOLATION_TB copy - Success."}, progress.Where(Function(line) line.EndsWith("copy - Success.")))
             Assert.Equal("30", DBUtil.GetFieldValue(Local("HH_VIOLATION_TB.xml"), "VIOLATION_ID", "1", "FEE_AMT"))
+
+            ' A malformed citation file is moved aside. A table that fails to come down keeps the
+            ' sync date, so the next sync asks for it again.
+            File.WriteAllText(Local("TICKET_26ETHH0100013.xml"), "<Citation>")
+            Dim colors As String = Path.Combine(server.DataFolder, "COLOR_CODE.xml")
+            File.WriteAllText(colors, File.ReadAllText(colors).Replace("CODE_CD>", "COLOR_CD>"))
+            Dim syncDate As String = TestData.Field("HH_DEVICE_TB.xml", "LAST_LOOKUP_SYNC_DATE")
+            progress = RunSync(officer, startSync)
+            Assert.True(File.Exists(Local("ERR_TICKET_26ETHH0100013.xml")))
+            Assert.False(File.Exists(Local("TICKET_26ETHH0100013.xml")))
+            Assert.Contains("Error: COLOR_CODE copy.", progress)
+            Assert.Equal(syncDate, TestData.Field("HH_DEVICE_TB.xml", "LAST_LOOKUP_SYNC_DATE"))
         End Using
     End Sub
 
     <Fact>
-    Public Sub AnUnknownDeviceAndADownServerAreReported()
+    Public Sub AnUnknownDeviceAnUnsetSyncDateAndADownServerAreReported()
         TestData.Reset()
         Using server As New AgencyServer, officer As New Screens
             FirstSetup(officer, "SC")
             Assert.Contains("Device HH01 is not an active device of agency SC", officer.Messages.Single())
+        End Using
+        Using server As New AgencyServer, officer As New Screens
+            Dim devices As String = Path.Combine(server.DataFolder, "HH_DEVICE_TB.xml")
+            File.WriteAllText(devices, File.ReadAllText(devices).Replace("LAST_LOOKUP_SYNC_DATE>", "LOOKUP_SYNC_DATE>"))
+            Assert.Contains("Error updating look up sync date.", FirstSetup(officer, "ET"))
+            Assert.Empty(officer.Messages)
         End Using
         AgencyServer.PointProgramAt("http://127.0.0.1:" & AgencyServer.FreePort() & "/HandheldCitationWS/DataManager.asmx")
         Using officer As New Screens
