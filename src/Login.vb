@@ -182,6 +182,8 @@ Public Class Login
                     lblErrorMsg.Text = "Invalid password."
                     Return False
                 End If
+            Else
+                lblErrorMsg.Text = "Invalid username."
             End If
         Catch exp As Exception
             lblErrorMsg.Text = exp.Message
@@ -206,7 +208,7 @@ Public Class Login
                 Dim iUserID As Integer
                 Dim arr() As String = sAgencyCodeAndUserID.Split("~"c)
                 sTokens = arr(0)
-                iUserID = arr(1)
+                If arr.Length > 1 Then iUserID = Val(arr(1))
                 If iUserID > 0 Then
                     ddUsername.SelectedValue = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\HH_USER_TB"), "USER_ID", iUserID, "USERNAME")
                     If iUserID = 902 Then

@@ -223,7 +223,7 @@ Public Class UserPref
     ''' </summary>
     Public Shared Function SaveUserPref(ByVal _UserPref As PellaLia.UserPref) As Boolean
         Dim nSessionVariables As SessionVariables = SessionVariables.GetSingleton
-        If Not File.Exists(XML_FILENAME) Then
+        If Not File.Exists(DBUtil.GetXmlPath(XML_FILENAME & nSessionVariables.LoginUserName)) Then
             Using FS As New FileStream(DBUtil.GetXmlPath(XML_FILENAME & nSessionVariables.LoginUserName), FileMode.Create)
                 Dim mySerializer As XmlSerializer = New XmlSerializer(GetType(PellaLia.UserPref))
                 Dim tmp As New PellaLia.UserPref
@@ -231,7 +231,7 @@ Public Class UserPref
             End Using
         End If
 
-        Using FS As New FileStream(DBUtil.GetXmlPath(XML_FILENAME & nSessionVariables.LoginUserName), FileMode.Open)
+        Using FS As New FileStream(DBUtil.GetXmlPath(XML_FILENAME & nSessionVariables.LoginUserName), FileMode.Create)
             Dim mySerializer As XmlSerializer = New XmlSerializer(GetType(PellaLia.UserPref))
             mySerializer.Serialize(FS, _UserPref)
             Return True

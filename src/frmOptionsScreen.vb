@@ -84,8 +84,8 @@ Public Class frmOptionsScreen
                 ddPlateType.SelectedValue = userPreference.PLATE_TYPE_ID.ToString
             End If
             ' The year list holds plain strings with no value member, so it is restored by text,
-            ' not by SelectedValue.
-            If userPreference.PLATE_EXP_YEAR.Length > 0 Then
+            ' not by SelectedValue. A file holding no year (Nothing) has Len 0.
+            If Len(userPreference.PLATE_EXP_YEAR) > 0 Then
                 ddYear.Text = userPreference.PLATE_EXP_YEAR
             End If
             If userPreference.VEH_STYLE_ID > 0 Then
@@ -112,7 +112,7 @@ Public Class frmOptionsScreen
 
 
         Catch ex As Exception
-
+            lblMessage.Text = ex.Message
 
         Finally
 
@@ -237,6 +237,7 @@ Public Class frmOptionsScreen
             Else
                 userPreference.RUN_ON_WAKEUP = 0
                 SetWakeupOff()
+                LoginInfo.IsWakeupFeatureOn = 0
             End If
 
             ' The form closes and returns to MainForm only when saving succeeds. On failure it

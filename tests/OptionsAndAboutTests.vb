@@ -43,6 +43,16 @@ Public Class OptionsAndAboutTests
         Assert.Equal({"2", "True"}, shown)
         Assert.Equal({"0", "0", "0"}, {"PLATE_STATE_ID", "PRINTER_ID", "RUN_ON_WAKEUP"}.Select(Function(e) TestData.Field("USER_PREF_jsmith.xml", e)))
         Assert.Equal({"0", "11", "0"}, File.ReadAllLines(events).Select(Function(line) line.Split(" "c)(0)))
+
+        ' Turned on again in the same session, it is registered again.
+        Using officer As New Screens(Sub(f)
+                                         Dim options As frmOptionsScreen = DirectCast(f, frmOptionsScreen)
+                                         options.chkRunAppOnWakeUp.Checked = True
+                                         options.mnuitmSave.PerformClick()
+                                     End Sub)
+            Show(New frmOptionsScreen)
+        End Using
+        Assert.Equal({"0", "11", "0", "0", "11"}, File.ReadAllLines(events).Select(Function(line) line.Split(" "c)(0)))
         File.Delete(events)
     End Sub
 
