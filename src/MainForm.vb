@@ -115,6 +115,7 @@ Public Class MainForm
                 frmLogin.Text = Me.Text
                 frmLogin.Owner = Me
                 frmLogin.ShowDialog()
+                frmLogin.Dispose()
                 dsUserPref = UserPref.GetUserPref() 'the preferences of the officer who logged in
                 ActivateAgain()
             Case "ValidatePlate"
@@ -134,30 +135,35 @@ Public Class MainForm
                 frmGenericViewer.Text = Me.Text
                 frmGenericViewer.Owner = Me
                 frmGenericViewer.ShowDialog()
+                frmGenericViewer.Dispose()
                 ActivateAgain()
             Case "PrintCitation"
                 Dim oPrnctn As New ZebraDevelopmentSDK.frmPrinterConnection
                 oPrnctn.Text = Me.Text
                 oPrnctn.Owner = Me
                 oPrnctn.ShowDialog()
+                oPrnctn.Dispose()
                 ActivateAgain()
             Case "CitationList"
                 frmCitations = New frmCitationList
                 frmCitations.Text = Me.Text
                 frmCitations.Owner = Me
                 frmCitations.ShowDialog()
+                frmCitations.Dispose()
                 ActivateAgain()
             Case "SyncCitations"
                 frmSync = New frmSyncScreen
                 frmSync.Text = Me.Text
                 frmSync.Owner = Me
                 frmSync.ShowDialog()
+                frmSync.Dispose()
                 ActivateAgain()
             Case "UserPref"
                 frmOptions = New frmOptionsScreen
                 frmOptions.Text = Me.Text
                 frmOptions.Owner = Me
                 frmOptions.ShowDialog()
+                frmOptions.Dispose()
                 dsUserPref = UserPref.GetUserPref() 'the preferences just saved
                 ActivateAgain()
             Case "About"
@@ -165,6 +171,7 @@ Public Class MainForm
                 frmAbout.Text = Me.Text
                 frmAbout.Owner = Me
                 frmAbout.ShowDialog()
+                frmAbout.Dispose()
                 ActivateAgain()
             Case Else
                 If Mainforms.CallingFormName = "ReloadDropDowns" Then
@@ -174,6 +181,7 @@ Public Class MainForm
                 frmMainView.Text = Me.Text
                 frmMainView.Owner = Me
                 frmMainView.ShowDialog()
+                frmMainView.Dispose()
                 ActivateAgain()
         End Select
     End Sub
@@ -520,8 +528,8 @@ Public Class MainForm
         Mainforms.PlateTypeDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PLATE_TYPE"), "CODE_ID", ddPlateType.SelectedValue, "CODE_DESC")
         Mainforms.ExpDateMonth = ddMonth.Text
         Mainforms.ExpDateYear = ddYear.Text
-        'query the permits only if the plate number changed
-        If Mainforms.PlateNbr <> txtPlateNbr.Text.Trim Then
+        'query the permits only if the plate number or state changed
+        If Mainforms.PlateNbr <> txtPlateNbr.Text.Trim OrElse Mainforms.PlateStateID <> CInt(ddPlateState.SelectedValue) Then
             Mainforms.PlateNbr = txtPlateNbr.Text.Trim.ToUpper
             Mainforms.PlateStateID = CInt(ddPlateState.SelectedValue)
             Mainforms.PlateStateCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_ID", ddPlateState.SelectedValue, "CODE_CD")
@@ -550,8 +558,8 @@ Public Class MainForm
             Mainforms.VehMakeDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MAKE"), "CODE_ID", ddMake.SelectedValue, "CODE_DESC")
             If ddModel.SelectedIndex > -1 Then
                 Mainforms.VehModelID = CInt(ddModel.SelectedValue)
-                Mainforms.VehModelCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL"), "CODE_ID", ddModel.SelectedValue, "CODE_CD")
-                Mainforms.VehModelDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL"), "CODE_ID", ddModel.SelectedValue, "CODE_DESC")
+                Mainforms.VehModelCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL_" & Mainforms.VehMakeCode), "CODE_ID", ddModel.SelectedValue, "CODE_CD")
+                Mainforms.VehModelDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL_" & Mainforms.VehMakeCode), "CODE_ID", ddModel.SelectedValue, "CODE_DESC")
             End If
         End If
         If ddColor.SelectedIndex > -1 Then

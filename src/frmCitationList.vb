@@ -58,12 +58,12 @@ Public Class frmCitationList
     End Try
 
     filenames = Directory.GetFiles(currentdirectory, SearchPattern)
-    Me.lblMessage.Text = String.Format("Total citations in handheld: {0}.", filenames.Length)
+    Me.lblMessage.Text = String.Format("Total citations in handheld: {0}.", Array.FindAll(filenames, Function(f) Not f.EndsWith("TICKET_.xml")).Length)
 
     For Each eachFileName In filenames
 
-      ' The "TICKET_.xml" template also matches the search pattern, so it is skipped here. It is
-      ' still counted in the total shown above.
+      ' The "TICKET_.xml" template also matches the search pattern, so it is skipped here, as it
+      ' is in the total shown above.
       If eachFileName.EndsWith("TICKET_.xml") Then
         'Empty file that is used to create and update citations xml tables. Ignore
         GoTo NextCitation

@@ -38,23 +38,32 @@ Public Class CitationTests
                     Assert.Equal("Plate number is required.", officer.Read(lastMessage))
                     officer.Act(Sub()
                                     main.txtValPlateNbr.Text = "PRM123"
+                                    main.ddValPlateState.SelectedValue = "36"
                                     main.btnCheckPlate.PerformClick()
                                 End Sub)
 
+                    ' Ohio has no permit for the plate; changed to Michigan, it has one.
                     officer.WaitUntil(Function() main.pnlPlateInfoEntry.Visible)
-                    Assert.Equal("RESIDENTIAL ZONE B", session.PermitDesc)
-                    Assert.Equal({"23", "1", "2027"}, officer.Read(Function() {main.ddPlateState.SelectedValue, main.ddPlateType.SelectedValue, main.ddYear.Text}))
+                    Assert.Equal({"36", "1", "2027"}, officer.Read(Function() {main.ddPlateState.SelectedValue, main.ddPlateType.SelectedValue, main.ddYear.Text}))
                     officer.Act(Sub()
+                                    main.ddPlateState.SelectedValue = "23"
                                     main.ddMonth.SelectedIndex = 2
                                     main.btnNext2.PerformClick()
                                 End Sub)
 
+                    officer.WaitUntil(Function() session.PermitDesc = "RESIDENTIAL ZONE B" AndAlso main.pnlPlateInfoEntry.Visible)
+                    officer.Act(Sub() main.btnNext2.PerformClick())
                     Assert.Equal("1", officer.Read(Function() main.ddStyle.SelectedValue))
                     officer.Act(Sub() main.ddMake.SelectedValue = "11")
                     Assert.Equal({"CAMR - Camry", "CORL - Corolla"}, officer.Read(Function() main.ddModel.Items.Cast(Of DataRowView).Select(Function(r) r("DESCRIPTION").ToString).ToArray))
                     officer.Act(Sub()
                                     main.ddModel.SelectedValue = "110"
                                     main.ddColor.SelectedValue = "1"
+                                    main.btnPrev3.PerformClick()
+                                End Sub)
+                    Assert.Equal("CAMRY", session.VehModelDesc)
+                    officer.Act(Sub()
+                                    main.btnNext2.PerformClick()
                                     main.btnNext3.PerformClick()
                                 End Sub)
 

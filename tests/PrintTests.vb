@@ -3,9 +3,11 @@ Imports PellaLia
 Public Class PrintTests
 
     <Theory>
-    <InlineData("~WITH HEADER~COMMENTS", "CitationList", "CitationList")>
-    <InlineData("TEST TICKET~~", "CitationReview", "ValidatePlate")>
-    Public Sub TheCitationInTheSessionIsPrintedOnTheChosenPrinter(ByVal notes3 As String, ByVal printedFrom As String, ByVal screenAfterYes As String)
+    <InlineData("~WITH HEADER~COMMENTS", "CitationList", "CitationList", "MAIN ST")>
+    <InlineData("TEST TICKET~~", "CitationReview", "ValidatePlate", "MAIN ST")>
+    <InlineData("", "CitationReview", "ValidatePlate", "MAIN ST")>
+    <InlineData("~WITH HEADER", "CitationReview", "ValidatePlate", "CITYHALLPARKINGLOTNORTH")>
+    Public Sub TheCitationInTheSessionIsPrintedOnTheChosenPrinter(ByVal notes3 As String, ByVal printedFrom As String, ByVal screenAfterYes As String, ByVal location As String)
         TestData.Reset()
         TestData.CopyAgencyData()
         Dim agency As XElement = XElement.Load(Path.Combine(TestData.Folder, "HH_AGENCY_TB.xml"))
@@ -22,7 +24,7 @@ Public Class PrintTests
         session.PlateNbr = "ABC123"
         session.ViolationDesc = "EXPIRED METER"
         session.ViolationFee = 25
-        session.LocationDesc = "MAIN ST"
+        session.LocationDesc = location
         session.CallingFormName = printedFrom
 
         Using officer As New Screens
@@ -39,6 +41,7 @@ Public Class PrintTests
         Assert.Contains("Parking Citation # 26ETHH0100042", label)
         Assert.Contains("MI ABC123", label)
         Assert.Contains("Viol: EXPIRED METER", label)
+        Assert.Contains(Left(location, 20), label)
         Assert.Contains("Fine Amount: $25", label)
         Assert.Matches("BARCODE 128 1 1 50 10 \d+ 26ETHH0100042", label)
         Assert.Equal(notes3.Contains("WITH HEADER"), label.Contains("PARKING VIOLATION" & vbCrLf & "LEFT"))

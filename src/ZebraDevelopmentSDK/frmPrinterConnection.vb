@@ -227,9 +227,9 @@ Partial Public Class frmPrinterConnection
                     ' NOTES3 holds positional "~"-separated flags: slot 0 "TEST TICKET", slot 1
                     ' "WITH HEADER", slot 2 "COMMENTS", e.g. "TEST TICKET~WITH HEADER~COMMENTS". A
                     ' blank slot turns that option off. Only the whole string is trimmed and
-                    ' upper-cased, so spaces around a "~" stop a flag from matching. A missing
-                    ' slot makes the index throw and ends in a Catch that shows the message.
-                    saOptions = dsData.Tables(0).Rows(0)("NOTES3").ToString().Trim().ToUpper().Split("~"c)
+                    ' upper-cased, so spaces around a "~" stop a flag from matching. Two more "~"
+                    ' make sure all three slots are there, so a missing slot is a blank one.
+                    saOptions = (dsData.Tables(0).Rows(0)("NOTES3").ToString().Trim().ToUpper() & "~~").Split("~"c)
                     sOnlinePaymentIndc = dsData.Tables(0).Rows(0)("USE_PAYMENT_SYSTEM_IND").ToString().Trim().ToUpper()
                     sOnlinePaymentUrl = dsData.Tables(0).Rows(0)("PAYMENT_URL_TXT").ToString().Trim()
                     If dsData.Tables(0).Rows(0)("NOTES2").ToString().Trim().Trim().Length > 0 Then
@@ -397,7 +397,7 @@ Partial Public Class frmPrinterConnection
             sAgencyLocFooter = dsData.Tables(0).Rows(0)("AGENCY_DESC_2").ToString()
             sAgencyAddress = dsData.Tables(0).Rows(0)("ADDRESS_LINE_1").ToString()
             sAgencyCity = dsData.Tables(0).Rows(0)("CITY_NM").ToString() + ", " + dsData.Tables(0).Rows(0)("STATE_CD").ToString() + " " + dsData.Tables(0).Rows(0)("ZIP_CD").ToString()
-            saOptions = dsData.Tables(0).Rows(0)("NOTES3").ToString().Trim().ToUpper().Split("~"c)
+            saOptions = (dsData.Tables(0).Rows(0)("NOTES3").ToString().Trim().ToUpper() & "~~").Split("~"c)
             sOnlinePaymentIndc = dsData.Tables(0).Rows(0)("USE_PAYMENT_SYSTEM_IND").ToString().Trim().ToUpper()
             sOnlinePaymentUrl = dsData.Tables(0).Rows(0)("PAYMENT_URL_TXT").ToString().Trim()
             If dsData.Tables(0).Rows(0)("NOTES2").ToString().Trim().Trim().Length > 0 Then
@@ -481,18 +481,18 @@ Partial Public Class frmPrinterConnection
                 ' LastIndexOf gives that space's 0-based index, and used as a Mid length it ends
                 ' the first part just before the space. For "123 MAIN STREET NORTH SIDE" the index
                 ' is 15, so it prints "123 MAIN STREET -" and then " NORTH SIDE", with the second
-                ' part at most 20 characters. If there is no space in the first 20, the length is
-                ' -1, Mid throws and the Catch at the end shows the message.
-                configLabel += "Location: " + Mid(CitationInfo.LocationDesc.ToString, 1, Mid(CitationInfo.LocationDesc.ToString, 1, 20).LastIndexOf(" ")) + " -" & vbCrLf
-                configLabel += "          " + Mid(CitationInfo.LocationDesc.ToString, Mid(CitationInfo.LocationDesc.ToString, 1, 20).LastIndexOf(" ") + 1, 20) + vbCrLf
+                ' part at most 20 characters. With no space in the first 20, it breaks after the
+                ' 20th character.
+                configLabel += "Location: " + Mid(CitationInfo.LocationDesc.ToString, 1, LastSpaceWithin(CitationInfo.LocationDesc.ToString, 20)) + " -" & vbCrLf
+                configLabel += "          " + Mid(CitationInfo.LocationDesc.ToString, LastSpaceWithin(CitationInfo.LocationDesc.ToString, 20) + 1, 20) + vbCrLf
             Else
                 y += 25
                 configLabel += "Location: " + CitationInfo.LocationDesc.ToString + vbCrLf
             End If
             If CitationInfo.LocationMeterNbr.ToString.Length > 18 Then
                 y += 50
-                configLabel += "Meter/Spot: " + Mid(CitationInfo.LocationMeterNbr.ToString, 1, Mid(CitationInfo.LocationMeterNbr.ToString, 1, 18).LastIndexOf(" ")) + " -" & vbCrLf
-                configLabel += "            " + Mid(CitationInfo.LocationMeterNbr.ToString, Mid(CitationInfo.LocationMeterNbr.ToString, 1, 18).LastIndexOf(" ") + 1, 20) + vbCrLf
+                configLabel += "Meter/Spot: " + Mid(CitationInfo.LocationMeterNbr.ToString, 1, LastSpaceWithin(CitationInfo.LocationMeterNbr.ToString, 18)) + " -" & vbCrLf
+                configLabel += "            " + Mid(CitationInfo.LocationMeterNbr.ToString, LastSpaceWithin(CitationInfo.LocationMeterNbr.ToString, 18) + 1, 20) + vbCrLf
             Else
                 y += 25
                 configLabel += "Meter/Spot: " + CitationInfo.LocationMeterNbr.ToString + vbCrLf
@@ -500,8 +500,8 @@ Partial Public Class frmPrinterConnection
             If saOptions(2).Equals("COMMENTS") Then
                 If CitationInfo.LocationCommentsDesc.ToString.Length > 20 Then
                     y += 65
-                    configLabel += "Comment: " + Mid(CitationInfo.LocationCommentsDesc.ToString, 1, Mid(CitationInfo.LocationCommentsDesc.ToString, 1, 20).LastIndexOf(" ")) + " -" & vbCrLf
-                    configLabel += Mid(CitationInfo.LocationCommentsDesc.ToString, Mid(CitationInfo.LocationCommentsDesc.ToString, 1, 20).LastIndexOf(" ") + 1, 30) + vbCrLf
+                    configLabel += "Comment: " + Mid(CitationInfo.LocationCommentsDesc.ToString, 1, LastSpaceWithin(CitationInfo.LocationCommentsDesc.ToString, 20)) + " -" & vbCrLf
+                    configLabel += Mid(CitationInfo.LocationCommentsDesc.ToString, LastSpaceWithin(CitationInfo.LocationCommentsDesc.ToString, 20) + 1, 30) + vbCrLf
                 Else
                     y += 40
                     configLabel += "Comment: " + CitationInfo.LocationCommentsDesc.ToString + vbCrLf
@@ -511,9 +511,9 @@ Partial Public Class frmPrinterConnection
             ' This uses the same split as Location, but these T lines are outside ML. So the
             ' second part, up to 30 characters, gets its own y, 45 dots lower.
             If CitationInfo.ViolationDesc.ToString.Length > 20 Then
-                configLabel += "T 7 1 39 " + y.ToString + " Viol: " + Mid(CitationInfo.ViolationDesc.ToString, 1, Mid(CitationInfo.ViolationDesc.ToString, 1, 20).LastIndexOf(" ")) & " -" & vbCrLf
+                configLabel += "T 7 1 39 " + y.ToString + " Viol: " + Mid(CitationInfo.ViolationDesc.ToString, 1, LastSpaceWithin(CitationInfo.ViolationDesc.ToString, 20)) & " -" & vbCrLf
                 y += 45
-                configLabel += "T 7 1 39 " + y.ToString + "" + Mid(CitationInfo.ViolationDesc.ToString, Mid(CitationInfo.ViolationDesc.ToString, 1, 20).LastIndexOf(" ") + 1, 30) + vbCrLf
+                configLabel += "T 7 1 39 " + y.ToString + "" + Mid(CitationInfo.ViolationDesc.ToString, LastSpaceWithin(CitationInfo.ViolationDesc.ToString, 20) + 1, 30) + vbCrLf
                 y += 45
             Else
                 configLabel += "T 7 1 39 " + y.ToString + " Viol: " + Mid(CitationInfo.ViolationDesc.ToString, 1, 30) + vbCrLf
@@ -590,7 +590,18 @@ Partial Public Class frmPrinterConnection
     End Sub
 
 
+    ''' <summary>
+    ''' The 0-based index of the last space within the first iWidth characters, where a long value
+    ''' breaks; iWidth when there is none, so that the value breaks after iWidth characters.
+    ''' </summary>
+    Private Function LastSpaceWithin(ByVal sText As String, ByVal iWidth As Integer) As Integer
+        Dim iSpace As Integer = Mid(sText, 1, iWidth).LastIndexOf(" ")
+        If iSpace < 0 Then iSpace = iWidth
+        Return iSpace
+    End Function
+
     Private Function GetAgencyInfo() As String
+        Dim reader As System.Xml.XmlTextReader = Nothing
         Try
             Dim xpath As String = DBUtil.GetXmlPath("XMLData\HH_AGENCY_TB")
 
@@ -608,7 +619,7 @@ Partial Public Class frmPrinterConnection
             Dim NOTES2 As String = "Citation"
 
             ' Read the agency file; it should have one row
-            Dim reader As New System.Xml.XmlTextReader(xpath)
+            reader = New System.Xml.XmlTextReader(xpath)
 
             ' tell the reader not to send empty lines (whitespaces)
             reader.WhitespaceHandling = System.Xml.WhitespaceHandling.Significant
@@ -656,6 +667,7 @@ Partial Public Class frmPrinterConnection
             ' order means changing both callers.
             Return AGENCY_NAME + "~" + AGENCY_DESC_1 + "~" + AGENCY_DESC_2 + "~" + ADDRESS_LINE_1 + "~" + ADDRESS_LINE_2 + "~" + CITY_NM + "~" + STATE_CD + "~" + ZIP_CD + "~" + sOnlinePaymentIndc + "~" + sOnlinePaymentUrl + "~" + NOTES2
         Catch x As Exception
+            If reader IsNot Nothing Then reader.Close()
             lblErrorMsg.Text = x.Message
         Finally
         End Try
