@@ -68,8 +68,8 @@ Public Class MainForm
         ToggleShowPanels()
         Try
             ' The wake-up registration is done once while the option is on, guarded by
-            ' IsWakeupFeatureOn, which Options resets when it turns it off. The empty Catch covers dsUserPref being Nothing, so a failure
-            ' here never blocks showing the screen.
+            ' IsWakeupFeatureOn, which Options resets when it turns it off. The empty Catch
+            ' covers dsUserPref being Nothing, so a failure here never blocks showing the screen.
             If dsUserPref.RUN_ON_WAKEUP > 0 AndAlso Mainforms.IsWakeupFeatureOn = 0 Then
                 SetWakeupOn()
                 Mainforms.IsWakeupFeatureOn = 1
