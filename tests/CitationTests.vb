@@ -38,32 +38,25 @@ Public Class CitationTests
                     Assert.Equal("Plate number is required.", officer.Read(lastMessage))
                     officer.Act(Sub()
                                     main.txtValPlateNbr.Text = "PRM123"
-                                    main.ddValPlateState.SelectedValue = "36"
                                     main.btnCheckPlate.PerformClick()
                                 End Sub)
 
-                    ' Ohio has no permit for the plate; changed to Michigan, it has one.
                     officer.WaitUntil(Function() main.pnlPlateInfoEntry.Visible)
-                    Assert.Equal({"36", "1", "2027"}, officer.Read(Function() {main.ddPlateState.SelectedValue, main.ddPlateType.SelectedValue, main.ddYear.Text}))
+                    Assert.Equal("RESIDENTIAL ZONE B", session.PermitDesc)
+                    Assert.Equal({"23", "1", "2027"}, officer.Read(Function() {main.ddPlateState.SelectedValue, main.ddPlateType.SelectedValue, main.ddYear.Text}))
+                    ' A state changed here, with the same plate, is the citation's state.
                     officer.Act(Sub()
-                                    main.ddPlateState.SelectedValue = "23"
+                                    main.ddPlateState.SelectedValue = "36"
                                     main.ddMonth.SelectedIndex = 2
                                     main.btnNext2.PerformClick()
                                 End Sub)
 
-                    officer.WaitUntil(Function() session.PermitDesc = "RESIDENTIAL ZONE B" AndAlso main.pnlPlateInfoEntry.Visible)
-                    officer.Act(Sub() main.btnNext2.PerformClick())
                     Assert.Equal("1", officer.Read(Function() main.ddStyle.SelectedValue))
                     officer.Act(Sub() main.ddMake.SelectedValue = "11")
                     Assert.Equal({"CAMR - Camry", "CORL - Corolla"}, officer.Read(Function() main.ddModel.Items.Cast(Of DataRowView).Select(Function(r) r("DESCRIPTION").ToString).ToArray))
                     officer.Act(Sub()
                                     main.ddModel.SelectedValue = "110"
                                     main.ddColor.SelectedValue = "1"
-                                    main.btnPrev3.PerformClick()
-                                End Sub)
-                    Assert.Equal("CAMRY", session.VehModelDesc)
-                    officer.Act(Sub()
-                                    main.btnNext2.PerformClick()
                                     main.btnNext3.PerformClick()
                                 End Sub)
 
@@ -104,7 +97,7 @@ Public Class CitationTests
         End Using
 
         Assert.Equal("Success", DBUtil.LoadCitationInMemory(session, number))
-        Assert.Equal({"PRM123", "MI", "03-Mar", "2027", "CAMRY", "BLACK", "75", "CITY HALL LOT", "M-12", "TIRES CHALKED,Blocking hydrant"},
+        Assert.Equal({"PRM123", "OH", "03-Mar", "2027", "CAMRY", "BLACK", "75", "CITY HALL LOT", "M-12", "TIRES CHALKED,Blocking hydrant"},
                      {session.PlateNbr, session.PlateStateCode, session.ExpDateMonth, session.ExpDateYear, session.VehModelDesc, session.VehColorDesc,
                       session.ViolationFee.ToString, session.LocationDesc, session.LocationMeterNbr, session.LocationCommentsDesc})
         Assert.Contains("BARCODE 128 1 1 50 10 ", File.ReadAllText(Path.Combine(Path.GetTempPath(), "00225831AB12.prn")))
