@@ -209,8 +209,8 @@ Public Class Agency
     If System.IO.File.Exists(XML_FILENAME) = False Then
       Using fs As New IO.FileStream(XML_FILENAME, IO.FileMode.Create)
         Dim ser As New Xml.Serialization.XmlSerializer(GetType(LookupData))
-        Dim _LookupData1 As New LookupData
-        ser.Serialize(fs, _LookupData1)
+        Dim _NewLookupData As New LookupData
+        ser.Serialize(fs, _NewLookupData)
       End Using
 		End If
 		Using fs As New IO.FileStream(XML_FILENAME, IO.FileMode.Open)

@@ -63,7 +63,7 @@ Public Class DeviceId
         ' One byte is stored per character. CByte throws OverflowException for any character above
         ' 255, so the seed text must stay within that range.
         Dim AppData(AppString.Length - 1) As Byte
-        Dim Updata As UInteger
+        Dim DeviceIDOutputSize As UInteger
 
         For i As Integer = 0 To AppString.Length - 1
             AppData(i) = CByte(AscW(AppString(i)))
@@ -76,13 +76,13 @@ Public Class DeviceId
         ReDim deviceIDOuput(19)
         ' This is an in/out size. 20 matches deviceIDOuput, which covers indexes 0 to 19, and
         ' tells the call how many bytes it may write.
-        Updata = 20
+        DeviceIDOutputSize = 20
 
         ' Version 1 is the application-specific kind listed in the constants above, and AppData
         ' seeds it. A failed call (a result other than S_OK, 0) gives no ID: "".
         If GetDeviceUniqueID(AppData, AppDataSize, _
              1, deviceIDOuput, _
-             Updata) <> 0 Then
+             DeviceIDOutputSize) <> 0 Then
             Return ""
         End If
 

@@ -61,8 +61,8 @@ Public Class Login
                 MsgBox("User preference not found. Set options first.", MsgBoxStyle.Information, "Setup User Prefs")
                 Mainforms.FormNameToShow = "UserPref"
             Else
-                Dim userPrefInst1 As UserPref = UserPref.GetUserPref()
-                If userPrefInst1.PLATE_STATE_ID = 0 Then
+                Dim oUserPref As UserPref = UserPref.GetUserPref()
+                If oUserPref.PLATE_STATE_ID = 0 Then
                     'no user pref
                     MsgBox("User preference not found. Set options first.", MsgBoxStyle.Information, "Setup User Prefs")
                     Mainforms.FormNameToShow = "UserPref"

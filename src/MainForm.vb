@@ -138,11 +138,11 @@ Public Class MainForm
                 frmGenericViewer.Dispose()
                 ActivateAgain()
             Case "PrintCitation"
-                Dim oPrnctn As New ZebraDevelopmentSDK.frmPrinterConnection
-                oPrnctn.Text = Me.Text
-                oPrnctn.Owner = Me
-                oPrnctn.ShowDialog()
-                oPrnctn.Dispose()
+                Dim oPrinter As New ZebraDevelopmentSDK.frmPrinterConnection
+                oPrinter.Text = Me.Text
+                oPrinter.Owner = Me
+                oPrinter.ShowDialog()
+                oPrinter.Dispose()
                 ActivateAgain()
             Case "CitationList"
                 frmCitations = New frmCitationList
@@ -307,8 +307,8 @@ Public Class MainForm
                 If Not Mainforms.VehMakeCode.Trim.Equals("") AndAlso Mainforms.VehMakeID > 0 Then
                     ddMake.SelectedValue = Mainforms.VehMakeID.ToString
                     'bind models based on the veh make selection
-                    Dim dsModelDropClass As String = "XMLData\VEHICLE_MODEL_" & Mainforms.VehMakeCode
-                    Dim strModelBindError As String = DBUtil.BindDropdown(dsModelDropClass, ddModel, "CODE_ID", "DESCRIPTION")
+                    Dim strModelXmlName As String = "XMLData\VEHICLE_MODEL_" & Mainforms.VehMakeCode
+                    Dim strModelBindError As String = DBUtil.BindDropdown(strModelXmlName, ddModel, "CODE_ID", "DESCRIPTION")
                     If strModelBindError.Length > 0 Then
                         lblVehicleInfoHdr.Text = strModelBindError
                     End If
@@ -375,15 +375,15 @@ Public Class MainForm
             Case "Review"
                 'generate a citation nbr for a new citation if not yet generated
                 If CitationInfoValues.CurrentCitationNbr.Equals("") Then
-                    Dim strCitationError As String
-                    strCitationError = DBUtil.GenerateCitationNbr()
+                    Dim strCitationNbr As String
+                    strCitationNbr = DBUtil.GenerateCitationNbr()
                     ' GenerateCitationNbr returns either the new number or a message containing
                     ' "Error". That substring is the only failure signal checked.
-                    If strCitationError.Contains("Error") Then
+                    If strCitationNbr.Contains("Error") Then
                         CitationInfoValues.FormNameToShow = "LocationInfoEntry"
                         MsgBox("Error generating citation number!", MsgBoxStyle.Critical, "Citation Nbr Error")
                     Else
-                        CitationInfoValues.CurrentCitationNbr = strCitationError
+                        CitationInfoValues.CurrentCitationNbr = strCitationNbr
                     End If
                 End If
                 ' The line prefixes written below, such as "Permit:", "Lic:", "Veh:",
@@ -452,11 +452,11 @@ Public Class MainForm
         strTBName = DBUtil.GetXmlPath("XMLData\HH_PLATES_WITH_PERMITS_TB")
         ' The key is built as "STATE~PLATE" to match the two key columns joined by "~". For
         ' example, state code MI and plate ABC123 look up "MI~ABC123".
-        Dim strPLateHasPermit As String = DBUtil.GetFieldValue(strTBName, "VEH_PLATE_STATE~VEH_PLATE_NBR", Mainforms.PlateStateCode & "~" & Mainforms.PlateNbr, "CODE_ID")
+        Dim strPlateHasPermit As String = DBUtil.GetFieldValue(strTBName, "VEH_PLATE_STATE~VEH_PLATE_NBR", Mainforms.PlateStateCode & "~" & Mainforms.PlateNbr, "CODE_ID")
         ' An empty result means no permit row. A numeric CODE_ID above zero means a permit. A
         ' non-numeric value would make CInt throw.
-        If strPLateHasPermit.Length > 0 Then
-            If CInt(strPLateHasPermit) > 0 Then
+        If strPlateHasPermit.Length > 0 Then
+            If CInt(strPlateHasPermit) > 0 Then
                 ' This tells the generic viewer which table to list for the permit that was found.
                 Mainforms.GenericTableName = "HH_PLATES_WITH_PERMITS_TB"
                 Return True
@@ -614,8 +614,8 @@ Public Class MainForm
         ' change rebinds the model list for that make.
         If ddMake.SelectedIndex = -1 Then Exit Sub
         Dim sVehMakeCode As String = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MAKE"), "CODE_ID", ddMake.SelectedValue, "CODE_CD")
-        Dim dsModelDropClass As String = "XMLData\VEHICLE_MODEL_" & sVehMakeCode
-        Dim strModelBindError As String = DBUtil.BindDropdown(dsModelDropClass, ddModel, "CODE_ID", "DESCRIPTION")
+        Dim strModelXmlName As String = "XMLData\VEHICLE_MODEL_" & sVehMakeCode
+        Dim strModelBindError As String = DBUtil.BindDropdown(strModelXmlName, ddModel, "CODE_ID", "DESCRIPTION")
         If strModelBindError.Length > 0 Then
             lblVehicleInfoHdr.Text = "ERROR::: Veh Model Load." & strModelBindError
         End If

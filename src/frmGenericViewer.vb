@@ -96,7 +96,7 @@ Public Class frmGenericViewer
 
     End Sub
 
-    Private Sub btnPrev7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
+    Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
         GenericInfoValues.FormNameToShow = GenericInfoValues.CallingFormName
         Me.Close()
     End Sub

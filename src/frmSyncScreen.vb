@@ -77,13 +77,13 @@ Public Class frmSyncScreen
             Dim lookupResult As New PellaLia.HandheldWebService.LookupInfo()
 
             Try
-                Dim lookupResultValidateDevice1 As New PellaLia.HandheldWebService.LookupInfo()
+                Dim lookupResultValidateDevice As New PellaLia.HandheldWebService.LookupInfo()
                 ' A result counts as valid only when SuccessInd is set and LookupData is present.
-                lookupResultValidateDevice1 = LookUpService.ValidateDevice(LoginValues.AgencyCode, strHandheldDeviceId, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
-                If lookupResultValidateDevice1.SuccessInd AndAlso Not lookupResultValidateDevice1.LookupData Is Nothing Then
+                lookupResultValidateDevice = LookUpService.ValidateDevice(LoginValues.AgencyCode, strHandheldDeviceId, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+                If lookupResultValidateDevice.SuccessInd AndAlso Not lookupResultValidateDevice.LookupData Is Nothing Then
                     lblProgress.Text = "Device validated... Please wait..."
                 Else
-                    MsgBox("Error: " & lookupResultValidateDevice1.ErrorMsg & "." & vbCrLf & _
+                    MsgBox("Error: " & lookupResultValidateDevice.ErrorMsg & "." & vbCrLf & _
                     "Go to Start/Settings/System/About => Device ID tab and change it.", _
                         MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Invalid Device ID")
 
@@ -110,7 +110,7 @@ Public Class frmSyncScreen
                 Exit Sub
             End Try
 
-            Dim nRowID As Integer = CInt(DbUtil.GetFieldValue(HH_DEVICE_XML_FNAME, "DEVICE_CD", Registry.GetValue("HKEY_LOCAL_MACHINE\Ident", "Name", "0000"), "DEVICE_ID"))
+            Dim nRowID As Integer = CInt(DBUtil.GetFieldValue(HH_DEVICE_XML_FNAME, "DEVICE_CD", Registry.GetValue("HKEY_LOCAL_MACHINE\Ident", "Name", "0000"), "DEVICE_ID"))
             ' A DEVICE_ID of 0 is treated as an unknown device, and lookup download is skipped.
             If nRowID = 0 Then
                 MsgBox("The device ID is not recognized in the system." & vbCrLf &
@@ -131,16 +131,16 @@ Public Class frmSyncScreen
             Dim lookupResult As New PellaLia.HandheldWebService.LookupInfo()
 
             Try
-                Dim lookupResultValidateDevice2 As New PellaLia.HandheldWebService.LookupInfo()
+                Dim lookupResultValidateDevice As New PellaLia.HandheldWebService.LookupInfo()
                 ' First setup validates against the agency picked in the dropdown. It is stored in
                 ' the session only after the server accepts it, because later web calls send
                 ' LoginValues.AgencyCode.
-                lookupResultValidateDevice2 = LookUpService.ValidateDevice(ddAgency.SelectedValue.ToString(), strHandheldDeviceId, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
-                If lookupResultValidateDevice2.SuccessInd AndAlso Not lookupResultValidateDevice2.LookupData Is Nothing Then
+                lookupResultValidateDevice = LookUpService.ValidateDevice(ddAgency.SelectedValue.ToString(), strHandheldDeviceId, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+                If lookupResultValidateDevice.SuccessInd AndAlso Not lookupResultValidateDevice.LookupData Is Nothing Then
                     lblProgress.Text = "Device validated... Please wait..."
                     LoginValues.AgencyCode = ddAgency.SelectedValue.ToString()
                 Else
-                    MsgBox("Error: " & lookupResultValidateDevice2.ErrorMsg & "." & vbCrLf & _
+                    MsgBox("Error: " & lookupResultValidateDevice.ErrorMsg & "." & vbCrLf & _
                     "Go to Start/Settings/System/About => Device ID tab and change it.", _
                         MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Invalid Device ID")
 
@@ -271,7 +271,7 @@ Public Class frmSyncScreen
         Dim lookupResultSyncMonitor As New PellaLia.HandheldWebService.LookupInfo()
         Dim lookupResultDownloadTable As New PellaLia.HandheldWebService.LookupInfo()
 
-        Dim SyncMonitorXmlPath As String = DbUtil.GetXmlPath("XMLData\SERVER_SYNC_MONITOR_TB")
+        Dim SyncMonitorXmlPath As String = DBUtil.GetXmlPath("XMLData\SERVER_SYNC_MONITOR_TB")
         ' Early default start, used when the device file has no last sync date, so the first sync
         ' requests every change.
         Dim strSyncDateTime As String = "2012-01-01 00:00:01"
@@ -281,7 +281,7 @@ Public Class frmSyncScreen
             Dim strLookupSyncDate As String
             ' A stored value must parse with CDate, or the conversion below throws outside the
             ' Try.
-            strLookupSyncDate = DbUtil.GetFieldValue(HH_DEVICE_XML_FNAME, "DEVICE_CD", strHandheldDeviceID, "LAST_LOOKUP_SYNC_DATE")
+            strLookupSyncDate = DBUtil.GetFieldValue(HH_DEVICE_XML_FNAME, "DEVICE_CD", strHandheldDeviceID, "LAST_LOOKUP_SYNC_DATE")
             If strLookupSyncDate.Length > 0 Then
                 strSyncDateTime = strLookupSyncDate
             End If

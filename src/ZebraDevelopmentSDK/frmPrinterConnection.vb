@@ -196,16 +196,16 @@ Partial Public Class frmPrinterConnection
     End Sub
 
 
-    Private Function getConfigLabel(ByVal printerLanguage__1 As ZSDK_API.Printer.PrinterLanguage) As Byte()
+    Private Function getConfigLabel(ByVal printerLanguage As ZSDK_API.Printer.PrinterLanguage) As Byte()
         Try
             Dim documentFormat As String = ""
             ' ZPL printers get only a fixed box with static text and none of the citation data.
-            If (printerLanguage__1 = ZSDK_API.Printer.PrinterLanguage.ZPL) Then
+            If (printerLanguage = ZSDK_API.Printer.PrinterLanguage.ZPL) Then
                 documentFormat = "^XA" & _
                     "^FO17,16^GB379,371,8^FS" & _
                     "^FT65,255^A0N,135,134^FDCLEMIS HANDHELD^FS" & _
                     "^XZ"
-            ElseIf (printerLanguage__1 = ZSDK_API.Printer.PrinterLanguage.CPCL) Then
+            ElseIf (printerLanguage = ZSDK_API.Printer.PrinterLanguage.CPCL) Then
                 Dim dsData As New DataSet()
                 Dim sAgencyName As String = ""
                 Dim sAgencyCity As String = ""
@@ -603,7 +603,7 @@ Partial Public Class frmPrinterConnection
     Private Function GetAgencyInfo() As String
         Dim reader As System.Xml.XmlTextReader = Nothing
         Try
-            Dim xpath As String = DBUtil.GetXmlPath("XMLData\HH_AGENCY_TB")
+            Dim sFilePath As String = DBUtil.GetXmlPath("XMLData\HH_AGENCY_TB")
 
             Dim AGENCY_NAME As String = ""
             Dim AGENCY_DESC_1 As String = ""
@@ -619,7 +619,7 @@ Partial Public Class frmPrinterConnection
             Dim NOTES2 As String = "Citation"
 
             ' Read the agency file; it should have one row
-            reader = New System.Xml.XmlTextReader(xpath)
+            reader = New System.Xml.XmlTextReader(sFilePath)
 
             ' tell the reader not to send empty lines (whitespaces)
             reader.WhitespaceHandling = System.Xml.WhitespaceHandling.Significant
