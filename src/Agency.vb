@@ -194,8 +194,7 @@ Public Class Agency
         Dim ser As New Xml.Serialization.XmlSerializer(GetType(LookupData))
         ' Deserialize exceptions, such as from a malformed file, are not caught here and reach the
         ' caller.
-        Dim _LookupData As LookupData = CType(ser.Deserialize(fs), LookupData)
-        Return _LookupData
+        Return CType(ser.Deserialize(fs), LookupData)
       End Using
     End If
   End Function

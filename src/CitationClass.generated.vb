@@ -542,8 +542,7 @@ Public Class Citation
             ' Citation.
             Using fs As New FileStream(sPath, FileMode.Open)
                 Dim xs As New XmlSerializer(GetType(Citation))
-                Dim oCitation As Citation = xs.Deserialize(fs)
-                Return oCitation
+                Return xs.Deserialize(fs)
             End Using
         End If
 

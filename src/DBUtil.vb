@@ -309,7 +309,6 @@ Public Class DBUtil
             'if other programs use this function then you will 
             'may have to sote the xml files somehter eles or through user selected path.
             Dim sFilePath As String = DBUtil.GetXmlPath("XMLData\TICKET_" & sCitationNbr)
-            Dim sTempString As String
 
             reader = New Xml.XmlTextReader(sFilePath)
             reader.WhitespaceHandling = Xml.WhitespaceHandling.None
@@ -318,7 +317,6 @@ Public Class DBUtil
             reader.Read()
             reader.Read()
 
-            Dim bFound As Boolean = False
             While reader.Read
                 ' Each AGENCY_CD element starts a full block. If a file held several blocks, the
                 ' later ones would overwrite the earlier values.
@@ -327,13 +325,12 @@ Public Class DBUtil
 
                     CitationInfo.CurrentCitationNbr = reader.ReadElementString("HH_CITATION_NBR")
                     CitationInfo.CitationDate = reader.ReadElementString("CITATION_DT")
-                    ' Elements read into sTempString are not kept; reading them only advances the
-                    ' reader.
-                    sTempString = reader.ReadElementString("CITATION_DT_STR").ToString
-                    sTempString = reader.ReadElementString("COURT_ID").ToString
+                    ' Elements read without being kept are read only to advance the reader.
+                    reader.ReadElementString("CITATION_DT_STR")
+                    reader.ReadElementString("COURT_ID")
                     CitationInfo.CitationUserID = reader.ReadElementString("USER_ID").ToString
-                    sTempString = reader.ReadElementString("USERNAME").ToString
-                    sTempString = reader.ReadElementString("USER_FULL_NAME").ToString
+                    reader.ReadElementString("USERNAME")
+                    reader.ReadElementString("USER_FULL_NAME")
                     ' CInt and CDbl throw on empty or non-numeric text, so every ID and fee
                     ' element must hold a number. CDbl uses the current culture.
                     CitationInfo.ViolationID = CInt(reader.ReadElementString("VIOLATION_ID"))
@@ -346,12 +343,12 @@ Public Class DBUtil
                     CitationInfo.LocationCommentsCode = reader.ReadElementString("LOCATION_COMMENTS_CD").ToString
                     CitationInfo.LocationCommentsDesc = reader.ReadElementString("LOCATION_COMMENTS_DESC").ToString
                     CitationInfo.LocationMeterNbr = reader.ReadElementString("METER_NBR").ToString
-                    sTempString = reader.ReadElementString("CHALK_DT").ToString
+                    reader.ReadElementString("CHALK_DT")
                     CitationInfo.PlateNbr = reader.ReadElementString("VEH_PLATE_NBR").ToString
                     CitationInfo.PlateStateID = CInt(reader.ReadElementString("VEH_STATE_ID"))
                     CitationInfo.PlateStateCode = reader.ReadElementString("VEH_STATE_CD").ToString
                     CitationInfo.PlateStateDesc = reader.ReadElementString("VEH_STATE_DESC").ToString
-                    sTempString = reader.ReadElementString("VEH_VIN_NBR").ToString
+                    reader.ReadElementString("VEH_VIN_NBR")
                     CitationInfo.PlateTypeID = CInt(reader.ReadElementString("VEH_PLATE_TYPE_ID"))
                     CitationInfo.PlateTypeCode = reader.ReadElementString("VEH_PLATE_TYPE_CD").ToString
                     CitationInfo.PlateTypeDesc = reader.ReadElementString("VEH_PLATE_TYPE_DESC").ToString

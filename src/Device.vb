@@ -176,11 +176,9 @@ Public Class Device
                         FileMode.Open)
                 Dim _Serializer As XmlSerializer = New XmlSerializer(
                                     GetType(Device))
-                ' Deserialize returns Object. The assignment relies on Option Strict being off in
-                ' this file.
-                Dim objDevice As Device = _Serializer.Deserialize(
-                    _Stream)
-                Return objDevice
+                ' Deserialize returns Object. The conversion on return relies on Option Strict
+                ' being off in this file.
+                Return _Serializer.Deserialize(_Stream)
             End Using
         End If
     End Function

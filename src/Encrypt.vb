@@ -9,7 +9,7 @@ Public Class Encrypt
         sArray = System.Text.Encoding.ASCII.GetBytes(sInpStr)
         Dim objsha1 As SHA1Managed = New SHA1Managed
 
-        hArray = CType(objsha1, HashAlgorithm).ComputeHash(sArray)
+        hArray = objsha1.ComputeHash(sArray)
 
         Dim retStr As String
         retStr = ""

@@ -37,9 +37,8 @@ Public Class Login
             Exit Sub
         End If
 
-        Dim sessionvar As SessionVariables = SessionVariables.GetSingleton
-        sessionvar.HandheldUniqueDeviceID = DeviceId.GetDeviceID
-        DBUtil.ClearCitationInMemory(sessionvar)     'clear the citation in memory first
+        Mainforms.HandheldUniqueDeviceID = DeviceId.GetDeviceID
+        DBUtil.ClearCitationInMemory(Mainforms)     'clear the citation in memory first
         Cursor.Current = Cursors.Default
 
         _bUserStillLoggedIn = AuthenticateUserDS(ddUsername.SelectedValue, txtPassword.Text.Trim)
@@ -108,15 +107,10 @@ Public Class Login
                             If objXMLRdr.Name.Equals("USER_PASSWORD") Then
                                 Dim sUserPassword As String = objXMLRdr.ReadElementString("USER_PASSWORD")
                                 If EncStr(sPassword).Equals(sUserPassword.ToString.ToUpper) Then
-                                    Dim sAgencyCode As String = objXMLRdr.ReadElementString("AGENCY_CD")
-                                    Mainforms.AgencyCode = sAgencyCode
-                                    sAgencyCode = objXMLRdr.ReadElementString("USER_ID")
-                                    Mainforms.LoginUserID = sAgencyCode
-                                    sAgencyCode = objXMLRdr.ReadElementString("USERNAME")
-                                    Mainforms.LoginUserName = sAgencyCode
-
-                                    sAgencyCode = objXMLRdr.ReadElementString("DISABLE_VOID_FOR_USER_IND")
-                                    Mainforms.DisableVoidForUser = sAgencyCode
+                                    Mainforms.AgencyCode = objXMLRdr.ReadElementString("AGENCY_CD")
+                                    Mainforms.LoginUserID = objXMLRdr.ReadElementString("USER_ID")
+                                    Mainforms.LoginUserName = objXMLRdr.ReadElementString("USERNAME")
+                                    Mainforms.DisableVoidForUser = objXMLRdr.ReadElementString("DISABLE_VOID_FOR_USER_IND")
                                     objXMLRdr.Close()
                                     objXMLRdr = Nothing
                                     Return True
@@ -153,10 +147,8 @@ Public Class Login
             objDS.ReadXml(spath)
             Dim ar(0) As DataColumn
             ar(0) = objDS.Tables(0).Columns.Item("ROW_ID")
-            Dim objPK As Object
-            objPK = sUserName
             objDS.Tables(0).PrimaryKey = ar
-            Dim objRow As DataRow = objDS.Tables(0).Rows.Find(objPK)
+            Dim objRow As DataRow = objDS.Tables(0).Rows.Find(sUserName)
 
             If Not objRow Is Nothing Then
                 If EncStr(sPassword).Equals(objRow.Item("PASSWORD").ToString.ToUpper) Then
@@ -204,10 +196,8 @@ Public Class Login
         If bDeviceNameExists Then
             Try
                 Dim sAgencyCodeAndUserID As String = AgencyAndUser()
-                Dim sTokens As String
                 Dim iUserID As Integer
                 Dim arr() As String = sAgencyCodeAndUserID.Split("~"c)
-                sTokens = arr(0)
                 If arr.Length > 1 Then iUserID = Val(arr(1))
                 If iUserID > 0 Then
                     ddUsername.SelectedValue = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\HH_USER_TB"), "USER_ID", iUserID, "USERNAME")
@@ -280,12 +270,9 @@ Public Class Login
         Try
 
             Dim sxmlpath As String = DBUtil.GetXmlPath("XMLData\HH_DEVICE_TB")
-            Dim bFound As Boolean
             Dim sFound, sUserID As String
             sFound = ""
             sUserID = ""
-            Dim xdId As String
-            xdId = ""
             objXMLRdr = New Xml.XmlTextReader(sxmlpath)
 
             'appropriately skip white spaces to read the Element Nodes
@@ -293,16 +280,15 @@ Public Class Login
 
             objXMLRdr.Read() 'read the xml Document Node
             objXMLRdr.Read() 'read the DataSet Element Node
-            bFound = False
             'read the DataSet Tables (1 or more) until end of file is reached
             Do While Not objXMLRdr.EOF()
                 objXMLRdr.Read() 'read each of the DataSet Table items
                 If objXMLRdr.IsStartElement Then
                     If objXMLRdr.Name.Equals("AGENCY_CD") Then
                         sFound = objXMLRdr.ReadElementString("AGENCY_CD")
-                        xdId = objXMLRdr.ReadElementString("DEVICE_ID")
-                        xdId = objXMLRdr.ReadElementString("DEVICE_CD")
-                        xdId = objXMLRdr.ReadElementString("DEVICE_DESC")
+                        objXMLRdr.ReadElementString("DEVICE_ID")
+                        objXMLRdr.ReadElementString("DEVICE_CD")
+                        objXMLRdr.ReadElementString("DEVICE_DESC")
                         sUserID = objXMLRdr.ReadElementString("USER_ID")
                         Return sFound & "~" & sUserID
                     End If

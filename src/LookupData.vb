@@ -148,11 +148,9 @@ Public Class LookupData
                         FileMode.Open)
                 Dim _Serializer As XmlSerializer = New XmlSerializer(
                                     GetType(LookupData))
-                ' Deserialize returns Object. The assignment relies on Option Strict being off in
-                ' this file.
-                Dim objLookupData As LookupData = _Serializer.Deserialize(
-                    _Stream)
-                Return objLookupData
+                ' Deserialize returns Object. The conversion on return relies on Option Strict
+                ' being off in this file.
+                Return _Serializer.Deserialize(_Stream)
             End Using
         End If
     End Function

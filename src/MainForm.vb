@@ -774,10 +774,6 @@ Public Class MainForm
     Private Function SaveCitation(ByVal dtCitationDate As Date) As String
         Dim CitationObject As Citation = New Citation
         Try
-            Dim sCitationdbFileName As String
-            ' Each citation is written under its own TICKET_ file name, keyed by the citation
-            ' number.
-            sCitationdbFileName = DBUtil.GetXmlPath("XMLData\TICKET_" + CitationInfoValues.CurrentCitationNbr)
             CitationObject.AGENCY_CD = CitationInfoValues.AgencyCode
             CitationObject.HH_CITATION_NBR = CitationInfoValues.CurrentCitationNbr
             CitationObject.CITATION_DT = dtCitationDate.ToShortDateString & " " & dtCitationDate.ToShortTimeString

@@ -79,8 +79,7 @@ Public Class SyncMonitor
             ' a LookupData.
             Using fs As New FileStream(XML_FILENAME, FileMode.Open)
                 Dim xs As New XmlSerializer(GetType(LookupData))
-                Dim _LookupData As LookupData = xs.Deserialize(fs)
-                Return _LookupData
+                Return xs.Deserialize(fs)
             End Using
         End If
 

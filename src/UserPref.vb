@@ -211,8 +211,7 @@ Public Class UserPref
                 Dim mySerializer As XmlSerializer = New XmlSerializer(GetType(PellaLia.UserPref))
                 ' A file that is not valid XML for this type makes Deserialize throw. Nothing here
                 ' catches that, so the error reaches the caller.
-                Dim tmp As PellaLia.UserPref = CType(mySerializer.Deserialize(FS), PellaLia.UserPref)
-                Return tmp
+                Return CType(mySerializer.Deserialize(FS), PellaLia.UserPref)
             End Using
         End If
 

@@ -303,7 +303,6 @@ NextCitation:
 
     If MsgBox("Are you sure you want to void this citation " & sSelectedCitationNbr & "?", MsgBoxStyle.YesNo, "Void Citation?") = MsgBoxResult.Yes Then
       'Update citation status as void.
-      Dim VoidedDate As DateTime = DateAndTime.Now
       Dim returnMesage As String = SaveCitation()
 
       ' An empty return from SaveCitation means the save succeeded.

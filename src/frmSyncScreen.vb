@@ -73,13 +73,10 @@ Public Class frmSyncScreen
 
         If File.Exists(HH_DEVICE_XML_FNAME) Then
             Dim LookUpService As New PellaLia.HandheldWebService.Service
-            Dim lookupAgenciesResult As New PellaLia.HandheldWebService.LookupInfo()
-            Dim lookupResult As New PellaLia.HandheldWebService.LookupInfo()
 
             Try
-                Dim lookupResultValidateDevice As New PellaLia.HandheldWebService.LookupInfo()
                 ' A result counts as valid only when SuccessInd is set and LookupData is present.
-                lookupResultValidateDevice = LookUpService.ValidateDevice(LoginValues.AgencyCode, strHandheldDeviceId, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+                Dim lookupResultValidateDevice As PellaLia.HandheldWebService.LookupInfo = LookUpService.ValidateDevice(LoginValues.AgencyCode, strHandheldDeviceId, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
                 If lookupResultValidateDevice.SuccessInd AndAlso Not lookupResultValidateDevice.LookupData Is Nothing Then
                     lblProgress.Text = "Device validated... Please wait..."
                 Else
@@ -127,15 +124,12 @@ Public Class frmSyncScreen
         Else
 
             Dim LookUpService As New PellaLia.HandheldWebService.Service
-            Dim lookupAgenciesResult As New PellaLia.HandheldWebService.LookupInfo()
-            Dim lookupResult As New PellaLia.HandheldWebService.LookupInfo()
 
             Try
-                Dim lookupResultValidateDevice As New PellaLia.HandheldWebService.LookupInfo()
                 ' First setup validates against the agency picked in the dropdown. It is stored in
                 ' the session only after the server accepts it, because later web calls send
                 ' LoginValues.AgencyCode.
-                lookupResultValidateDevice = LookUpService.ValidateDevice(ddAgency.SelectedValue.ToString(), strHandheldDeviceId, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+                Dim lookupResultValidateDevice As PellaLia.HandheldWebService.LookupInfo = LookUpService.ValidateDevice(ddAgency.SelectedValue.ToString(), strHandheldDeviceId, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
                 If lookupResultValidateDevice.SuccessInd AndAlso Not lookupResultValidateDevice.LookupData Is Nothing Then
                     lblProgress.Text = "Device validated... Please wait..."
                     LoginValues.AgencyCode = ddAgency.SelectedValue.ToString()

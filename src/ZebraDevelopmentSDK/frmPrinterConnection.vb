@@ -613,7 +613,6 @@ Partial Public Class frmPrinterConnection
             Dim CITY_NM As String = ""
             Dim STATE_CD As String = ""
             Dim ZIP_CD As String = ""
-            Dim sIgnored As String = ""
             Dim sOnlinePaymentIndc As String = ""
             Dim sOnlinePaymentUrl As String = ""
             Dim NOTES2 As String = "Citation"
@@ -627,9 +626,7 @@ Partial Public Class frmPrinterConnection
             ' move to the first row
             reader.Read() ' Should be the AGENCY_DS data set
             reader.Read() ' Should be the <AGENCY_TB> tag with (we hope) one row
-            Dim AGENCY_ID_ As String = reader.GetAttribute("ROW_ID")
             ' Text values in XML are contained within the first child node of the element.  
-            Dim bFound As Boolean = False
 
             While (Not reader.EOF)
                 reader.Read()
@@ -649,13 +646,13 @@ Partial Public Class frmPrinterConnection
                         CITY_NM = reader.ReadElementString("CITY_NM")
                         STATE_CD = reader.ReadElementString("STATE_CD")
                         ZIP_CD = reader.ReadElementString("ZIP_CD")
-                        sIgnored = reader.ReadElementString("PHONE_NBR")
-                        sIgnored = reader.ReadElementString("COURT_ID")
-                        sIgnored = reader.ReadElementString("NOTES1")
+                        reader.ReadElementString("PHONE_NBR")
+                        reader.ReadElementString("COURT_ID")
+                        reader.ReadElementString("NOTES1")
                         NOTES2 = reader.ReadElementString("NOTES2")
-                        sIgnored = reader.ReadElementString("CREATED_BY")
-                        sIgnored = reader.ReadElementString("CREATED_DT")
-                        sIgnored = reader.ReadElementString("ACTIVE_IND")
+                        reader.ReadElementString("CREATED_BY")
+                        reader.ReadElementString("CREATED_DT")
+                        reader.ReadElementString("ACTIVE_IND")
                         sOnlinePaymentIndc = reader.ReadElementString("USE_PAYMENT_SYSTEM_IND")
                         sOnlinePaymentUrl = reader.ReadElementString("PAYMENT_URL_TXT")
                     End If
