@@ -158,9 +158,9 @@ Public Class Login
                     Mainforms.LoginFullName = "Ofcr: " & objRow.Item("LAST_NAME").ToString & " (" & objRow.Item("BADGE_NBR").ToString & ")"
 
                     'Is the handheld set up yet?
-                    Dim deviceCode As String = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\HH_DEVICE_TB"), "DEVICE_CD", CType(Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\Ident", "Name", "0000"), String), "DEVICE_ID")
-                    If Not deviceCode.Equals("") Then
-                        Mainforms.DeviceID = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\HH_DEVICE_TB"), "DEVICE_CD", CType(Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\Ident", "Name", "0000"), String), "DEVICE_ID")
+                    Dim sDeviceID As String = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\HH_DEVICE_TB"), "DEVICE_CD", CType(Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\Ident", "Name", "0000"), String), "DEVICE_ID")
+                    If Not sDeviceID.Equals("") Then
+                        Mainforms.DeviceID = sDeviceID
                     End If
                     Mainforms.LoginPassword = sPassword
                     Try

@@ -107,9 +107,9 @@ Public Class frmSyncScreen
                 Exit Sub
             End Try
 
-            Dim nRowID As Integer = CInt(DBUtil.GetFieldValue(HH_DEVICE_XML_FNAME, "DEVICE_CD", Registry.GetValue("HKEY_LOCAL_MACHINE\Ident", "Name", "0000"), "DEVICE_ID"))
+            Dim nDeviceID As Integer = CInt(DBUtil.GetFieldValue(HH_DEVICE_XML_FNAME, "DEVICE_CD", Registry.GetValue("HKEY_LOCAL_MACHINE\Ident", "Name", "0000"), "DEVICE_ID"))
             ' A DEVICE_ID of 0 is treated as an unknown device, and lookup download is skipped.
-            If nRowID = 0 Then
+            If nDeviceID = 0 Then
                 MsgBox("The device ID is not recognized in the system." & vbCrLf &
                 "Go to Start/Settings/System/About => Device ID tab and change it.", _
                     MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Invalid Device ID")
