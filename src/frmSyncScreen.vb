@@ -48,7 +48,7 @@ Public Class frmSyncScreen
 
         ' The device id is the Name value under HKLM\Ident, with "0000" used when that value is
         ' absent.
-        Dim strHandheldDeviceId As String = CType(Registry.GetValue("HKEY_LOCAL_MACHINE\Ident", "Name", "0000"), String)
+        Dim strHandheldDeviceID As String = CType(Registry.GetValue("HKEY_LOCAL_MACHINE\Ident", "Name", "0000"), String)
 
         If Not File.Exists(HH_DEVICE_XML_FNAME) Then
             ' Returning here happens before anything is disabled, so the screen stays usable.
@@ -57,7 +57,7 @@ Public Class frmSyncScreen
                 Exit Sub
             End If
 
-            lblProgress.Text = "Selected: " & ddAgency.SelectedValue.ToString() & "::" & strHandheldDeviceId
+            lblProgress.Text = "Selected: " & ddAgency.SelectedValue.ToString() & "::" & strHandheldDeviceID
             ' Repaints the label before the web calls, which run on the UI thread and block it.
             Application.DoEvents()
         End If
@@ -76,7 +76,7 @@ Public Class frmSyncScreen
 
             Try
                 ' A result counts as valid only when SuccessInd is set and LookupData is present.
-                Dim lookupResultValidateDevice As PellaLia.HandheldWebService.LookupInfo = LookUpService.ValidateDevice(LoginValues.AgencyCode, strHandheldDeviceId, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+                Dim lookupResultValidateDevice As PellaLia.HandheldWebService.LookupInfo = LookUpService.ValidateDevice(LoginValues.AgencyCode, strHandheldDeviceID, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
                 If lookupResultValidateDevice.SuccessInd AndAlso Not lookupResultValidateDevice.LookupData Is Nothing Then
                     lblProgress.Text = "Device validated... Please wait..."
                 Else
@@ -129,7 +129,7 @@ Public Class frmSyncScreen
                 ' First setup validates against the agency picked in the dropdown. It is stored in
                 ' the session only after the server accepts it, because later web calls send
                 ' LoginValues.AgencyCode.
-                Dim lookupResultValidateDevice As PellaLia.HandheldWebService.LookupInfo = LookUpService.ValidateDevice(ddAgency.SelectedValue.ToString(), strHandheldDeviceId, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+                Dim lookupResultValidateDevice As PellaLia.HandheldWebService.LookupInfo = LookUpService.ValidateDevice(ddAgency.SelectedValue.ToString(), strHandheldDeviceID, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
                 If lookupResultValidateDevice.SuccessInd AndAlso Not lookupResultValidateDevice.LookupData Is Nothing Then
                     lblProgress.Text = "Device validated... Please wait..."
                     LoginValues.AgencyCode = ddAgency.SelectedValue.ToString()
