@@ -57,17 +57,12 @@ Public Class frmCitationList
       'No citations in list. Do nothing.
     End Try
 
-    filenames = Directory.GetFiles(currentdirectory, SearchPattern)
-    Me.lblMessage.Text = String.Format("Total citations in handheld: {0}.", Array.FindAll(filenames, Function(f) Not f.EndsWith("TICKET_.xml")).Length)
+    ' The "TICKET_.xml" template also matches the search pattern. It is the empty file that is used
+    ' to create and update citations xml tables, so it is left out of the list and its total.
+    filenames = Array.FindAll(Directory.GetFiles(currentdirectory, SearchPattern), Function(f) Not f.EndsWith("TICKET_.xml"))
+    Me.lblMessage.Text = String.Format("Total citations in handheld: {0}.", filenames.Length)
 
     For Each eachFileName In filenames
-
-      ' The "TICKET_.xml" template also matches the search pattern, so it is skipped here, as it
-      ' is in the total shown above.
-      If eachFileName.EndsWith("TICKET_.xml") Then
-        'Empty file that is used to create and update citations xml tables. Ignore
-        GoTo NextCitation
-      End If
 
       ' Strips this fixed install folder and the "TICKET_" prefix for display. Files outside that
       ' folder keep their full path in the text.
@@ -107,7 +102,6 @@ Public Class frmCitationList
 
       End If
 
-NextCitation:
     Next
 
   End Sub
